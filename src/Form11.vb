@@ -885,20 +885,26 @@ Public Class Form11
         Dim mondai As String
         Dim mondai2 As String
         Dim mondai3 As String
-        Dim Anum As Integer = rnd.Next(2, 16)                                'a%
+        Dim Anum As Integer
         Dim Bnum As Integer
-        Do
-            Bnum = rnd.Next(2, 11)                              'b%
-        Loop While Anum = Bnum
-        ' Cnum and Dnum are multiples of Anum+Bnum, so the divisions below come out whole.
-        Dim Cnum As Integer = (Anum + Bnum) * rnd.Next(1, 10) * 100      'c
-        Dim Dnum As Integer = (Anum + Bnum) * rnd.Next(1, 11)            'd
+        Dim Cnum As Integer
+        Dim Dnum As Integer
         Dim ansx As Integer
         Dim ansy As Integer
-        ' From x+y=Cnum and Anum*x - Bnum*y = 100*Dnum. Example: Anum 5, Bnum 3, multipliers 2 and
-        ' 4 give Cnum 1600, Dnum 32, x 1000 and y 600; check 0.05*1000 - 0.03*600 = 32.
-        ansx = (Bnum * Cnum + Dnum * 100) / (Anum + Bnum)
-        ansy = (Anum * Cnum - Dnum * 100) / (Anum + Bnum)
+        ' Drawn again until the 北地区 population y is positive.
+        Do
+            Anum = rnd.Next(2, 16)                                'a%
+            Do
+                Bnum = rnd.Next(2, 11)                              'b%
+            Loop While Anum = Bnum
+            ' Cnum and Dnum are multiples of Anum+Bnum, so the divisions below come out whole.
+            Cnum = (Anum + Bnum) * rnd.Next(1, 10) * 100      'c
+            Dnum = (Anum + Bnum) * rnd.Next(1, 11)            'd
+            ' From x+y=Cnum and Anum*x - Bnum*y = 100*Dnum. Example: Anum 5, Bnum 3, multipliers 2 and
+            ' 4 give Cnum 1600, Dnum 32, x 1000 and y 600; check 0.05*1000 - 0.03*600 = 32.
+            ansx = (Bnum * Cnum + Dnum * 100) / (Anum + Bnum)
+            ansy = (Anum * Cnum - Dnum * 100) / (Anum + Bnum)
+        Loop While ansy <= 0
         monkota(15) = ansx
         monkota(16) = ansy
         monkotas(15) = "x+y=" + Cnum.ToString
@@ -972,7 +978,7 @@ Public Class Form11
                 sikibun3(70, 120, monkotas(10))
                 g3.DrawString("(2)", fnt, Brushes.Black, 0, 160)
                 g3.DrawString("歩いた距離　" + monkota(13).ToString + "m", fnt, Brushes.Black, 50, 160)
-                g3.DrawString("走った時間　" + monkota(14).ToString + "m", fnt, Brushes.Black, 50, 200)
+                g3.DrawString("走った距離　" + monkota(14).ToString + "m", fnt, Brushes.Black, 50, 200)
                 g3.DrawString("式", fnt, Brushes.Black, 0, 240)
                 kakko(50, 240)
                 sikibun3(70, 240, monkotas(11))

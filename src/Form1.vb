@@ -1,0 +1,6 @@
+Public Class Form1
+    ' Each chapter opens as its default instance, which the answer sheets read.
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Form11.Show()
+    End Sub
+End Class
