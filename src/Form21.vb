@@ -575,7 +575,7 @@ Public Class Form21
         kotae = kotag * kotaa + kotaf * kotab
         kotah = kotag * kotac + kotaf * kotad
 
-        stm = "　あるイベントの入場料は，大人" & kotaa.ToString & "人と中学生" & kotab.ToString & "人では" & kotae.ToString & "円，大人" & kotac.ToString & "人と中学生" & kotad.ToString & "人では" & kotah.ToString & "円である。大人１人，中学生１人のそれぞれの入場料を大人" & "x円" & "，" & "y円" & "として連立方程式をつくりそれぞれの入場料を求めなさい。"
+        stm = "　あるイベントの入場料は，大人" & kotaa.ToString & "人と中学生" & kotab.ToString & "人では" & kotae.ToString & "円，大人" & kotac.ToString & "人と中学生" & kotad.ToString & "人では" & kotah.ToString & "円である。大人１人，中学生１人のそれぞれの入場料を大人" & "x円" & "，中学生" & "y円" & "として連立方程式をつくりそれぞれの入場料を求めなさい。"
 
         monkota(1) = kotag : monkota(2) = kotaf
         monkotas(1) = kotaa.ToString & "x+" & kotab.ToString & "y=" & kotae.ToString
@@ -838,7 +838,7 @@ Public Class Form21
         Select Case monnum
             Case 1
                 g3.DrawString("大人　　" & monkota(1) & "円", fnt, Brushes.Black, 0, 0)
-                g3.DrawString("子ども　" & monkota(2) & "円", fnt, Brushes.Black, 0, 40)
+                g3.DrawString("中学生　" & monkota(2) & "円", fnt, Brushes.Black, 0, 40)
                 g3.DrawString("式", fnt, Brushes.Black, 0, 80)
                 Call kakko(0, 120)
 

@@ -18,12 +18,12 @@ Public Class Chapter1Tests
         Assert.True(Holds(f.monkotas(9), f.monkota(11), f.monkota(12)))
         Assert.True(Holds(f.monkotas(10), f.monkota(11), f.monkota(12)))
         Assert.True(Holds(f.monkotas(11), f.monkota(13), f.monkota(14)))
-        Assert.Equal(Val(f.monkotas(14)), f.monkota(13) / Val(f.monkotas(12)) + f.monkota(14) / Val(f.monkotas(13)), 6)
+        Assert.True(Holds("x/" & f.monkotas(12) & "+y/" & f.monkotas(13) & "=" & f.monkotas(14), f.monkota(13), f.monkota(14)))
         f.Button6.PerformClick()
         Assert.True(Holds(f.monkotas(15), f.monkota(15), f.monkota(16)))
         Assert.True(Holds(f.monkotas(16), f.monkota(15), f.monkota(16)))
         Assert.True(Holds(f.monkotas(17), f.monkota(17), f.monkota(18)))
-        Assert.Equal(Val(f.monkotas(20)), f.monkota(17) / Val(f.monkotas(18)) + f.monkota(18) / Val(f.monkotas(19)), 6)
+        Assert.True(Holds("x/" & f.monkotas(18) & "+y/" & f.monkotas(19) & "=" & f.monkotas(20), f.monkota(17), f.monkota(18)))
     End Sub
 
     <Fact>

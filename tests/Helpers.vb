@@ -16,21 +16,15 @@ Module Helpers
     ''' The open window of type T, or Nothing.
     ''' </summary>
     Function Opened(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().SingleOrDefault()
+        Return Application.OpenForms.OfType(Of T)().SingleOrDefault(Function(f) f.GetType() Is GetType(T))
     End Function
 
     ''' <summary>
-    ''' True when eq, a linear equation such as "0.05x-0.03y=32", holds for x and y.
+    ''' True when eq, such as "0.05x-0.03y=32" or "108(x+2)=y/3", holds for x and y.
     ''' </summary>
     Function Holds(eq As String, x As Double, y As Double) As Boolean
-        Dim sides = eq.Split("="c)
-        Dim sum As Double = 0
-        For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(sides(0), "([+-]?)([\d.]*)([xy])")
-            Dim k As Double = If(m.Groups(2).Value = "", 1, Val(m.Groups(2).Value))
-            If m.Groups(1).Value = "-" Then k = -k
-            sum += k * If(m.Groups(3).Value = "x", x, y)
-        Next
-        Return Math.Abs(sum - Val(sides(1))) < 0.001
+        Dim sides = eq.Split("="c).Select(Function(s) CDbl(New Data.DataTable().Compute(Text.RegularExpressions.Regex.Replace(s, "(?<=[\d)])(?=[xy(])", "*").Replace("x", "(" & x & ")").Replace("y", "(" & y & ")"), ""))).ToArray()
+        Return Math.Abs(sides(0) - sides(1)) < 0.001
     End Function
 
     ''' <summary>

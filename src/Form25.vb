@@ -1,0 +1,3 @@
+Public Class Form25
+
+End Class

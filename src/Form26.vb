@@ -1,0 +1,3 @@
+Public Class Form26
+
+End Class
