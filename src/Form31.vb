@@ -803,12 +803,14 @@ aa:
         Dim b1 As Integer
         Dim b2 As Integer
 
-        ' x lies in -8..9 and y differs from it; a and b lie in -9..10, are nonzero, and differ
-        ' from each other.
-        tmp2a = 9 - rnd.Next(0, 18)
+        ' x lies in -8..9 and y differs from it, and neither is 0, which would leave the system in a
+        ' and b unsolvable; a and b lie in -9..10, are nonzero, and differ from each other.
+        Do
+            tmp2a = 9 - rnd.Next(0, 18)
+        Loop While tmp2a = 0
         Do
             tmp2b = 9 - rnd.Next(0, 18)
-        Loop While tmp2a = tmp2b
+        Loop While tmp2a = tmp2b Or tmp2b = 0
         Do
             a = 10 - rnd.Next(0, 20)
             b = 10 - rnd.Next(0, 20)

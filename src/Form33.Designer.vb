@@ -320,7 +320,7 @@ Partial Class Form33
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(299, 24)
         Me.Label18.TabIndex = 531
-        Me.Label18.Text = "1を8に等分して0.1にした3個分"
+        Me.Label18.Text = "1を8に等分してその3個分"
         '
         'PictureBox7
         '

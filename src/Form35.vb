@@ -1,0 +1,3 @@
+Public Class Form35
+
+End Class
