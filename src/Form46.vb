@@ -1,0 +1,3 @@
+Public Class Form46
+
+End Class
