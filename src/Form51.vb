@@ -1074,7 +1074,7 @@ End Sub
     End Sub
     ''' <summary>
     ''' Printing draws six fresh problems; the one on screen is replaced. Each mon call overwrites
-    ''' img, and afterwards monnum and the answer panel belong to problem 6.
+    ''' img, and afterwards monnum, the answer panel and the graph button belong to problem 6.
     ''' </summary>
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
         Form52.Close()
@@ -1101,6 +1101,9 @@ End Sub
         gc.DrawLine(pen1b, 652, 0, 652, 1935)
         Form52.PictureBox1.Image = canvas
         Form53.Show()
+        ' The sheet ends on problem 6, so its graph button shows, as after 問題6.
+        Button11.Show()
+        Button10.Hide()
     End Sub
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Call mon4()

@@ -1,0 +1,3 @@
+Public Class Form56
+
+End Class

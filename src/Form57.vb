@@ -1,0 +1,3 @@
+Public Class Form57
+
+End Class
