@@ -269,6 +269,8 @@ Public Class Form63
             If st1.Length > 0 Then
                 moji(rank) = st1
                 mojix = ""
+                ' -1 until an x or y is found, so a row without them is drawn whole.
+                ixue = -1
                 If moji(rank) IsNot Nothing Then
                     ix = moji(rank).IndexOf("x")
                     jx = moji(rank).IndexOf("y")
@@ -302,7 +304,7 @@ Public Class Form63
                             ra1 = moji(rank).Remove(0, ixue + 1)
                             ix = ra1.IndexOf("x")
                             jx = ra1.IndexOf("y")
-                            ixue = 0
+                            ixue = -1
                             If ix >= 0 And jx >= 0 Then
                                 If ix < jx Then
                                     ixue = ix

@@ -1,0 +1,3 @@
+Public Class Form65
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form69
+
+End Class
