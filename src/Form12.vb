@@ -1,7 +1,7 @@
 Public Class Form12
     ' The six-problem sheet: the chapter window hands PictureBox1 its 1300x1935 canvas.
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim pd As New System.Drawing.Printing.PrintDocument()
+        Dim pd As New PrintDocument()
         AddHandler pd.PrintPage, AddressOf PrintDocument1_PrintPage
         Dim pdi As New PrintDialog()
         pdi.Document = pd
@@ -14,7 +14,7 @@ Public Class Form12
     ''' <summary>
     ''' Scales the sheet to fit inside the page margins, keeping its proportions.
     ''' </summary>
-    Private Sub PrintDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument1_PrintPage(sender As Object, e As PrintPageEventArgs)
         Dim pic As Image = PictureBox1.Image
         Dim r As Rectangle = e.MarginBounds
         Dim bai As Double = Math.Min(r.Width / pic.Width, r.Height / pic.Height)

@@ -1,6 +1,3 @@
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Printing
-Imports System.Runtime.InteropServices
 Public Class Form23
     Dim memoryImage As Bitmap
     Dim img As New Bitmap(800, 800)
@@ -12,7 +9,6 @@ Public Class Form23
     Dim fntc As New Font("Times New Roman", 26)
     Dim fntcc As New Font("Times New Roman", 23, FontStyle.Italic)
     Dim fnt As New Font("ＭＳ 明朝", 20)
-    Dim fntt As New Font("ＭＳ Ｐゴシック", 12)
 
     Dim pen2b As Pen = New Pen(Color.Black, 2)
     ''' <summary>
@@ -43,23 +39,6 @@ Public Class Form23
     Public Shared Function LenB(ByVal stTarget As String) As Integer
         Dim sjisEnc As System.Text.Encoding = System.Text.Encoding.GetEncoding("Shift_JIS")
         Return sjisEnc.GetByteCount(stTarget)
-    End Function
-    ' *** sRight[文字列関数] 機能：指定された文字列から右側の指定バイト数を取り出す
-    Public Shared Function sRight(ByVal stTarget As String, ByVal iLength As Integer) As String
-
-        ' 指定された長さより対象文字列の長さの方が長い場合
-
-        If iLength <= stTarget.Length Then
-
-            ' 右側から指定バイト分の文字列を返す
-
-            Return stTarget.Substring(stTarget.Length - iLength)
-        Else
-
-            ' 指定バイト数が対象文字列より長い場合、対象文字列をそのまま返す
-
-            Return stTarget
-        End If
     End Function
 
     ' *** sLeft[文字列関数] 機能：指定された文字列から左側の指定バイト数を取り出す

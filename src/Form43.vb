@@ -1,5 +1,3 @@
-Imports System.Drawing.Printing
-Imports System.Runtime.InteropServices
 Public Class Form43
 
     <DllImport("gdi32.dll")>
@@ -31,7 +29,6 @@ Public Class Form43
     ''' </summary>
     Dim fntcc As New Font("Times New Roman", 23, FontStyle.Italic)
     Dim fnt As New Font("ＭＳ 明朝", 20)
-    Dim fntt As New Font("ＭＳ Ｐゴシック", 12)
     Dim pen2b As New Pen(Color.Black, 2)
 
     ''' <summary>
@@ -44,18 +41,6 @@ Public Class Form43
         ' Shift_JIS stores half-width characters in one byte and full-width ones in two, so the
         ' byte count minus the length gives the number of full-width characters.
         Return System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(stTarget)
-    End Function
-
-    ''' <summary>
-    ''' This returns the whole string when iLength exceeds its length, and an empty string stays
-    ''' empty.
-    ''' </summary>
-    Public Shared Function sRight(stTarget As String, iLength As Integer) As String
-        If iLength <= stTarget.Length Then
-            Return stTarget.Substring(stTarget.Length - iLength)
-        Else
-            Return stTarget
-        End If
     End Function
 
     ''' <summary>
