@@ -340,10 +340,6 @@ Public Class Form43
         Next
     End Sub
     ''' <summary>
-    ''' Same as sikibun3, but draws on the problem image and does not reassign PictureBox1.Image, so
-    ''' the caller must show the image.
-    ''' </summary>
-    ''' <summary>
     ''' The "{" is drawn in a 100×100 scratch buffer and stretched to 100×200, so one brace spans
     ''' two equation rows 40 px apart. The buffer is wiped first because gkakko uses it too.
     ''' </summary>

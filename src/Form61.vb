@@ -1315,15 +1315,16 @@ ccc:
     End Sub
 
     ''' <summary>
-    ''' Closes the hint forms that Button9 may have opened.
-    ''' </summary>
-    ''' <summary>
     ''' This chapter draws no graphs, so the グラフ図 buttons stay hidden, as on Form51 until 問題5.
     ''' </summary>
     Private Sub Form61_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Button10.Hide()
         Button11.Hide()
     End Sub
+
+    ''' <summary>
+    ''' Closes the hint forms that Button9 may have opened.
+    ''' </summary>
     Private Sub Form61_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
         Form64.Close()
         Form65.Close()

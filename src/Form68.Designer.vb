@@ -55,9 +55,9 @@ Partial Class Form68
         Me.Label3.Font = New System.Drawing.Font("MS UI Gothic", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label3.Location = New System.Drawing.Point(12, 76)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(471, 19)
+        Me.Label3.Size = New System.Drawing.Size(566, 19)
         Me.Label3.TabIndex = 2
-        Me.Label3.Text = "今月の代金の関係（さらに○％引き＝×（100−○）÷100）"
+        Me.Label3.Text = "今月の代金の関係（さらに○％引き＝先月の値段×（100−○）÷100）"
         '
         'Label4
         '
