@@ -93,7 +93,7 @@ Public Class Form11
         Dim numw4 As Integer
         Dim numw5 As Integer
         If sita = "0" Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             numw3 = (uelen * 14) - 9
         Else
 
@@ -390,8 +390,9 @@ Public Class Form11
         For j = 1 To 13
             If st1.Length > 0 Then
                 s(j) = st1
+                st1 = ""
                 maru = ""
-                Dim noy As Integer
+                Dim noy As Integer = -1
                 Dim noy2 As Integer
                 If s(j) IsNot Nothing Then
 
@@ -432,7 +433,7 @@ Public Class Form11
                         g3.DrawString(maru, fntcc, Brushes.Black, xx + num2 + 1, yy + (gy * (j - 1)) - 6)
                         If suuji > noy + 1 Then
                             Dim asn As String = s(j).Remove(0, noy + 1)
-                            Dim nokem As Integer
+                            Dim nokem As Integer = -1
                             numx = asn.IndexOf("x")
                             numx2 = asn.IndexOf("y")
                             If numx >= 0 And numx2 >= 0 Then
@@ -497,8 +498,12 @@ Public Class Form11
 
                                             g3.DrawString(asr3, fnt, Brushes.Black, xx + r1len(j) + warilen + warilen2, yy + (gy * (j - 1)))
                                         End If
+                                    Else
+                                        g3.DrawString(asr2, fnt, Brushes.Black, xx + r1len(j) + warilen, yy + (gy * (j - 1)))
                                     End If
                                 End If
+                            Else
+                                g3.DrawString(asn, fnt, Brushes.Black, xx + r1len(j) - 2, yy + (gy * (j - 1)))
                             End If
                         End If
                     Else
@@ -540,6 +545,7 @@ Public Class Form11
                     If r2len(j) <= 40 Then
                         space = (suu * 2) - (r2len(j))
                         space = (space - 0.1) / 2
+                        If suu + space > st1.Length Then space = st1.Length - suu
                         s(j) = st1.Substring(0, suu + space)
                     End If
                     nokori = st1.Remove(0, suu + space)            '次の行と使わない文字数

@@ -170,7 +170,7 @@ Public Class Form13
         ' A denominator of "0" means no fraction. Only ue is drawn, and mojihaba is reduced by 9
         ' so that the 9 added later cancels out.
         If (sita = "0") Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
 
             mojihaba = ii * 14 - 9
         Else
@@ -299,7 +299,7 @@ Public Class Form13
         bunsu3 = i
     End Function
     ''' <summary>
-    ''' Draws st1 with its first three x or y letters in italic, at rows 40 px apart.
+    ''' Draws st1 on one row, with its first three x or y letters in italic.
     ''' </summary>
     Sub sikibun4(xx As Integer, yy As Integer, st1 As String)
         Dim s(15) As String
@@ -320,8 +320,10 @@ Public Class Form13
         For ii = 1 To 13
             If st1.Length > 0 Then
                 s(ii) = st1
+                st1 = ""
 
                 kz = ""
+                uex = -1
                 If Not s(ii) Is Nothing Then
 
                     uex2(ii) = s(ii).IndexOf("x")
@@ -364,6 +366,7 @@ Public Class Form13
                             s3 = s(ii).Remove(0, uex + 1)
                             uex2(ii) = s3.IndexOf("x")
                             uex01 = s3.IndexOf("y")
+                            uex0 = -1
 
                             If uex2(ii) >= 0 And uex01 >= 0 Then
                                 '指数がx切片とy切片を含んでいる
@@ -455,11 +458,13 @@ Public Class Form13
                                         End If
                                     Else
                                         '指数を含んでいない時
+                                        g3.DrawString(s5, fnt, Brushes.Black, xx + i + j, yy + yk2 * (ii - 1))
                                     End If
 
                                 End If
                             Else
                                 '指数を含んでいない時
+                                g3.DrawString(s3, fnt, Brushes.Black, xx + i - 2, yy + yk2 * (ii - 1))
                             End If
                         End If
 
@@ -516,6 +521,7 @@ Public Class Form13
                         ii2 = 42 - han(ii)
                         '奇数なら数を大きく偶数なら数を小さく
                         ii2 = CInt((ii2 - 0.1) / 2)
+                        If 21 + ii2 > st1.Length Then ii2 = st1.Length - 21
                         s(ii) = st1.Substring(0, 21 + ii2)
                     End If
                     s2 = st1.Remove(0, 21 + ii2)

@@ -78,7 +78,7 @@ Public Class Form21
 
         ' A denominator of "0" means ue is drawn alone, with no bar.
         If sita = "0" Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             suu = suu1 * 14 - 9
         Else
             If suu1 >= suu2 Then
@@ -324,7 +324,7 @@ Public Class Form21
         Dim xend5x2 As Integer, xend5b2 As Integer, xend6b As Integer, xend6x As Integer, xend6x2 As Integer
         Dim st8 As String
         Dim xend3x1 As Integer, xend3b1 As Integer
-        Dim nn As Integer
+        Dim nn As Integer = -1
 
         Dim yplus As Integer = 40
         For z = 1 To 1
@@ -361,6 +361,7 @@ Public Class Form21
                             st3 = sta(z).Remove(0, nn + 1)
                             xxy = st3.IndexOf("x")
                             yyy = st3.IndexOf("y")
+                            xend3x1 = -1
                             If xxy >= 0 And yyy >= 0 Then
                                 If xxy < yyy Then
                                     xend3x1 = xxy : st8 = "x"
@@ -407,8 +408,9 @@ Public Class Form21
                                             st7 = st5.Remove(0, xend5x2 + 1)
                                             g3.DrawString(st7, fnt, Brushes.Black, xx + kkx2 + xend4x2 + xend6x2, yy + (yplus * (z - 1)))
                                         End If
+                                    Else
+                                        g3.DrawString(st5, fnt, Brushes.Black, xx + kkx2 + xend4x2, yy + (yplus * (z - 1)))
                                     End If
-                                    g3.DrawString(st5, fnt, Brushes.Black, xx + kkx2 + xend4x2, yy + (yplus * (z - 1)))
                                     st1 = ""
                                 End If
                             Else
@@ -454,6 +456,7 @@ Public Class Form21
                     If kks(z) <= 40 Then
                         suum = 42 - kks(z)
                         suum = (suum - 0.1) / 2
+                        If 21 + suum > st1.Length Then suum = st1.Length - 21
                         sta(z) = st1.Substring(0, 21 + suum)
 
                     End If

@@ -140,7 +140,7 @@ Public Class Form23
 
         ' A denominator of "0" means ue is drawn alone, with no bar.
         If sita = "0" Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             suu = suu1 * 14 - 9
         Else
             If suu1 >= suu2 Then
@@ -236,7 +236,7 @@ Public Class Form23
         Dim xend5x2 As Integer, xend5b2 As Integer, xend6b As Integer, xend6x As Integer, xend6x2 As Integer
         Dim st8 As String
         Dim xend3x1 As Integer, xend3b1 As Integer
-        Dim nn As Integer
+        Dim nn As Integer = -1
 
         Dim yplus As Integer = 40
         For z = 1 To 1
@@ -273,6 +273,7 @@ Public Class Form23
                             st3 = sta(z).Remove(0, nn + 1)
                             xxy = st3.IndexOf("x")
                             yyy = st3.IndexOf("y")
+                            xend3x1 = -1
                             If xxy >= 0 And yyy >= 0 Then
                                 If xxy < yyy Then
                                     xend3x1 = xxy : st8 = "x"
@@ -319,8 +320,9 @@ Public Class Form23
                                             st7 = st5.Remove(0, xend5x2 + 1)
                                             g3.DrawString(st7, fnt, Brushes.Black, xx + kkx2 + xend4x2 + xend6x2, yy + (yplus * (z - 1)))
                                         End If
+                                    Else
+                                        g3.DrawString(st5, fnt, Brushes.Black, xx + kkx2 + xend4x2, yy + (yplus * (z - 1)))
                                     End If
-                                    g3.DrawString(st5, fnt, Brushes.Black, xx + kkx2 + xend4x2, yy + (yplus * (z - 1)))
                                     st1 = ""
                                 End If
                             Else
@@ -365,6 +367,7 @@ Public Class Form23
                     If kks(z) <= 40 Then
                         suum = 42 - kks(z)
                         suum = (suum - 0.1) / 2
+                        If 21 + suum > st1.Length Then suum = st1.Length - 21
                         sta(z) = st1.Substring(0, 21 + suum)
 
                     End If
@@ -538,7 +541,7 @@ Public Class Form23
         sikibun3(570, yy, monkotas(14))
         sikibun3(570, yy + 40, monkotas(15))
 
-        ' monkotas(17) is often longer than sikibun3 takes, so it goes through sikibun4.
+        ' monkotas(17), often over 21 characters, is drawn on one row by sikibun4.
         yy = 600
         g3.DrawString("６．", fnt, Brushes.Black, 0, yy)
         g3.DrawString("りんご　" & monkota(15) & "個", fnt, Brushes.Black, 50, yy)

@@ -86,7 +86,7 @@ Public Class Form31
         ' A denominator of "0" marks a whole number: no bar is drawn, and the width comes from the
         ' numerator alone.
         If sita = "0" Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             bunsu = suuue * 14 - 9
             GoTo aa
         End If
@@ -387,6 +387,7 @@ aa:
 
 
                 xs = ""
+                idou = -1
                 If st(i) IsNot Nothing Then
                     nn1 = st(i).IndexOf("x")
                     dd1 = st(i).IndexOf("y")
@@ -420,6 +421,7 @@ aa:
                             x2 = st(i).Remove(0, idou + 1)
                             nn1 = x2.IndexOf("x")
                             dd1 = x2.IndexOf("y")
+                            idou7 = -1
                             If nn1 >= 0 And dd1 >= 0 Then
                                 If nn1 < dd1 Then
                                     idou7 = nn1
@@ -480,8 +482,8 @@ aa:
                                             g3.DrawString(x5, fnt, Brushes.Black, xx + idou3 + idou9 + idou11, yy + kai * (i - 1))
                                         End If
                                     Else
+                                        g3.DrawString(x3, fnt, Brushes.Black, xx + idou3 + idou9, yy + kai * (i - 1))
                                     End If
-                                    g3.DrawString(x3, fnt, Brushes.Black, xx + idou3 + idou9, yy + kai * (i - 1))
                                     st1 = ""
                                 End If
                             Else
@@ -531,6 +533,7 @@ aa:
                     If lb(i) <= 40 Then
                         idou22 = 42 - lb(i)
                         idou22 = (idou22 - 0.1) / 2
+                        If 21 + idou22 > st1.Length Then idou22 = st1.Length - 21
                         st(i) = st1.Substring(0, 21 + idou22)
                     End If
 
@@ -658,6 +661,7 @@ aa:
                     If lb(i) <= 40 Then
                         idou22 = 42 - lb(i)
                         idou22 = (idou22 - 0.1) / 2
+                        If 21 + idou22 > st1.Length Then idou22 = st1.Length - 21
                         st(i) = st1.Substring(0, 21 + idou22)
                     End If
 

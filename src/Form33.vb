@@ -150,7 +150,7 @@ Public Class Form33
         If sita = "0" Then
             '分子のみ
             '上描く
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             ' With the 9 added at the end, a bare numerator advances 14 px per character. For
             ' "12", owari is 19, so the result is xx + 28 plus the trailing parts.
             owari = se * 14 - 9
@@ -351,6 +351,7 @@ Public Class Form33
 
 
                             If ny2 < 0 Then
+                                g3.DrawString(ue2, fnt, Brushes.Black, xx + ny1 - 2, yy + yazu * (ub - 1))
                             Else
                                 ue3 = ue2.Substring(0, ny2)
                                 su2p = ue3.Length
@@ -413,8 +414,9 @@ Public Class Form33
                                             ue6 = ue4.Remove(0, nx + 1)
                                             g3.DrawString(ue6, fnt, Brushes.Black, xx + ny1 + nw2 + hn1, yy + yazu * (ub - 1))
                                         End If
+                                    Else
+                                        g3.DrawString(ue4, fnt, Brushes.Black, xx + ny1 + nw2, yy + yazu * (ub - 1))
                                     End If
-                                    g3.DrawString(ue4, fnt, Brushes.Black, xx + ny1 + nw2, yy + yazu * (ub - 1))
                                     st1 = ""
                                 End If
                             End If
@@ -465,6 +467,7 @@ Public Class Form33
                         ' down. With 23 spare bytes, 23 / 2 = 11.5 would round to the even 12, but
                         ' 22.9 / 2 = 11.45 gives 11.
                         kara = (kara - 0.1) / 2
+                        If 21 + kara > st1.Length Then kara = st1.Length - 21
                         bumb(ub) = st1.Substring(0, 21 + kara)
                     End If
                     ya = st1.Remove(0, 21 + kara)

@@ -77,7 +77,7 @@ Public Class Form41
         ' On this branch only the numerator is drawn, with no bar. The width ll*14-9 cancels the
         ' +9 added to the result below.
         If sita = "0" Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             xxxx = ll * 14 - 9
         Else
             If ll >= lll Then
@@ -332,6 +332,7 @@ Public Class Form41
                 stx(i) = st1
                 Dim huugou As String
                 huugou = ""
+                n = -1
                 If stx(i) IsNot Nothing Then
                     hindex = stx(i).IndexOf("x")
                     px = stx(i).IndexOf("y")
@@ -365,6 +366,7 @@ Public Class Form41
                             ste = stx(i).Remove(0, n + 1)
                             hindex = ste.IndexOf("x")
                             px = ste.IndexOf("y")
+                            n1 = -1
                             If hindex >= 0 And px >= 0 Then
                                 If hindex < px Then
                                     n1 = hindex
@@ -426,8 +428,9 @@ Public Class Form41
                                             stc = stf.Remove(0, n2 + 1)
                                             g3.DrawString(stc, fnt, Brushes.Black, xx + lenc + len2 + len4, yy + (gg * (i - 1)))
                                         End If
+                                    Else
+                                        g3.DrawString(stf, fnt, Brushes.Black, xx + lenc + len2, yy + (gg * (i - 1)))
                                     End If
-                                    g3.DrawString(stf, fnt, Brushes.Black, xx + lenc + len2, yy + (gg * (i - 1)))
                                     st1 = ""
                                 End If
                             Else
@@ -465,6 +468,7 @@ Public Class Form41
                     If leng(i) <= ((28 - 7) * 2 - 2) Then
                         m = (28 - 7) * 2 - leng(i)
                         m = (m - 0.1) / 2
+                        If 28 - 7 + m > st1.Length Then m = st1.Length - (28 - 7)
                         stx(i) = st1.Substring(0, 28 - 7 + m)
                     End If
                     stb = st1.Remove(0, 28 - 7 + m)
@@ -578,6 +582,7 @@ Public Class Form41
                     If leng(i) <= ((28 - 7) * 2 - 2) Then
                         m = (28 - 7) * 2 - leng(i)
                         m = (m - 0.1) / 2
+                        If 28 - 7 + m > st1.Length Then m = st1.Length - (28 - 7)
                         stx(i) = st1.Substring(0, 28 - 7 + m)
                     End If
                     stb = st1.Remove(0, 28 - 7 + m)

@@ -124,7 +124,7 @@ Public Class Form43
         ' On this branch only the numerator is drawn, with no bar. The width ll*14-9 cancels the
         ' +9 added to the result below.
         If sita = "0" Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             xxxx = ll * 14 - 9
         Else
             If ll >= lll Then
@@ -246,6 +246,7 @@ Public Class Form43
                     If leng(i) <= ((28 - 7) * 2 - 2) Then
                         m = (28 - 7) * 2 - leng(i)
                         m = (m - 0.1) / 2
+                        If 28 - 7 + m > st1.Length Then m = st1.Length - (28 - 7)
                         stx(i) = st1.Substring(0, 28 - 7 + m)
                     End If
                     stb = st1.Remove(0, 28 - 7 + m)

@@ -87,7 +87,7 @@ Public Class Form51
         ' With no bar, add2 is 14 per character minus 9, so the +9 below cancels it. For ue "12",
         ' it returns xx + 28.
         If sita = "0" Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             add2 = st1Len * 14 - 9
         ElseIf st1Len >= st2Len Then
             Dim ue1 As String
@@ -377,6 +377,7 @@ Public Class Form51
                 Dim bLen As Integer
                 Dim idx, idy, ind3k, ind4k, ind5k, ind6k As Integer
                 str2 = ""
+                ind2 = -1
 
                 If st(ddi) IsNot Nothing Then
                     idx = st(ddi).IndexOf("x")
@@ -425,6 +426,7 @@ Public Class Form51
                             st1sita = st(ddi).Remove(0, ind2 + 1)
 
                             ind4k = -1
+                            ind3k = -1
                             idx = st1sita.IndexOf("x")
 
                             idy = st1sita.IndexOf("y")
@@ -518,10 +520,9 @@ Public Class Form51
                                                           yy + yokaku * (ddi - 1))
                                         End If
                                     Else
+                                        g3.DrawString(stp2, fnt, Brushes.Black, xx + adds2 + adds1,
+                                        yy + yokaku * (ddi - 1))
                                     End If
-
-                                    g3.DrawString(stp2, fnt, Brushes.Black, xx + adds2 + adds1,
-                                    yy + yokaku * (ddi - 1))
 
                                     st1 = ""
                                 End If
@@ -584,6 +585,7 @@ End Sub
                     If addsitaLen(ddi) <= 40 Then
                         adds1 = 42 - addsitaLen(ddi)
                         adds1 = (adds1 - 0.1) / 2
+                        If 21 + adds1 > st1.Length Then adds1 = st1.Length - 21
                         st(ddi) = st1.Substring(0, 21 + adds1)
                     End If
 
@@ -731,6 +733,7 @@ End Sub
                     If addsitaLen(ddi) <= 40 Then
                         adds1 = 42 - addsitaLen(ddi)
                         adds1 = (adds1 - 0.1) / 2
+                        If 21 + adds1 > st1.Length Then adds1 = st1.Length - 21
                         st(ddi) = st1.Substring(0, 21 + adds1)
                     End If
 

@@ -130,7 +130,7 @@ Public Class Form53
         ' A denominator of "0" marks a whole number, so ue is drawn alone, 13 px lower, with no
         ' bar.
         If sita = "0" Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             ' Taking off 9 here cancels the 9 px bar overhang added to the return value, so a
             ' whole number advances by a1 * 14.
             stw = a1 * 14 - 9
@@ -267,6 +267,7 @@ Public Class Form53
                 sts(i) = st1
 
                 st = ""
+                lxx0 = -1
 
                 If sts(i) IsNot Nothing Then
 
@@ -309,6 +310,7 @@ Public Class Form53
 
                             llxx = st3.IndexOf("x")
                             llyy = st3.IndexOf("y")
+                            chx1 = -1
                             If llxx >= 0 And llyy >= 0 Then
                                 If llxx < llyy Then
                                     chx1 = llxx
@@ -378,12 +380,14 @@ Public Class Form53
                                             sttx = st5.Remove(0, chx + 1)
                                             g3.DrawString(sttx, fnt, Brushes.Black, xx + nx0 + nx1 + nx2, yy + kawa * (i - 1))
                                         End If
+                                    Else
+                                        g3.DrawString(st5, fnt, Brushes.Black, xx + nx0 + nx1, yy + kawa * (i - 1))
                                     End If
-
-                                    g3.DrawString(st5, fnt, Brushes.Black, xx + nx0 + nx1, yy + kawa * (i - 1))
                                     st1 = ""
                                 End If
 
+                            Else
+                                g3.DrawString(st3, fnt, Brushes.Black, xx + nx0 - 2, yy + kawa * (i - 1))
                             End If
 
                         End If
@@ -435,6 +439,7 @@ Public Class Form53
                         ' The 0.1 makes the Integer assignment round odd halves down. A shortfall
                         ' of 3 gives 1.45, which becomes 1, where 1.5 would round to 2.
                         nms(i) = (nms(i) - 0.1) / 2
+                        If 21 + nms(i) > st1.Length Then nms(i) = st1.Length - 21
                         sts(i) = st1.Substring(0, 21 + nms(i))
 
                     End If

@@ -89,7 +89,7 @@ Public Class Form61
         ' "0" means no denominator. f = a*14 - 9 so later positions at xx + f + 9 start exactly 14
         ' px per character after xx.
         If sita = "0" Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             f = a * 14 - 9
             GoTo ccc
         End If
@@ -447,6 +447,7 @@ ccc:
 
                 moji(i) = st1
                 mojie = ""
+                k5 = -1
 
                 If Not moji(i) Is Nothing Then
                     k9 = moji(i).IndexOf("x") 'xは-1以上の数が入る
@@ -486,6 +487,7 @@ ccc:
 
                             k9 = mojib.IndexOf("x") 'xは-1以上の数が入る
                             k10 = mojib.IndexOf("y")
+                            k7 = -1
                             'x,yがどちらもある場合
                             If k9 >= 0 And k10 >= 0 Then
                                 If k9 < k10 Then
@@ -561,8 +563,9 @@ ccc:
                                             g3.DrawString(k1, fnt, Brushes.Black, xx + xxb + yyb + k5, yy + yy_a * (i - 1))
                                         End If
 
+                                    Else
+                                        g3.DrawString(mojid, fnt, Brushes.Black, xx + xxb + yyb, yy + yy_a * (i - 1))
                                     End If
-                                    g3.DrawString(mojid, fnt, Brushes.Black, xx + xxb + yyb, yy + yy_a * (i - 1))
                                     st1 = ""
 
                                 End If
@@ -634,6 +637,7 @@ ccc:
                     If moji3(i) <= 40 Then
                         ybun = 42 - moji3(i) 'スペースを残しておく
                         ybun = (ybun - 0.1) / 2
+                        If 21 + ybun > st1.Length Then ybun = st1.Length - 21
                         moji(i) = st1.Substring(0, 21 + ybun)
                     End If
                     mojib = st1.Remove(0, 21 + ybun)
@@ -784,6 +788,7 @@ ccc:
                     If moji3(i) <= 40 Then
                         ybun = 42 - moji3(i) 'スペースを残しておく
                         ybun = (ybun - 0.1) / 2
+                        If 21 + ybun > st1.Length Then ybun = st1.Length - 21
                         moji(i) = st1.Substring(0, 21 + ybun)
                     End If
                     mojib = st1.Remove(0, 21 + ybun)

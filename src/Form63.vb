@@ -155,7 +155,7 @@ Public Class Form63
         Dim kei As Integer, bun As Integer
         ' A denominator of "0" means no fraction: ue is drawn alone with no bar.
         If sita = "0" Then
-            g.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
+            g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             bun = uelen * 14 - 9
         Else
             If uelen >= sitalen Then
@@ -366,10 +366,13 @@ Public Class Form63
                                             ra5 = ra3.Remove(0, ixue + 1)
                                             g3.DrawString(ra5, fnt, Brushes.Black, xx + ran2 + ran3 + ran5, yy + suuji * (rank - 1))
                                         End If
+                                    Else
+                                        g3.DrawString(ra3, fnt, Brushes.Black, xx + ran2 + ran3, yy + suuji * (rank - 1))
                                     End If
-                                    g3.DrawString(ra3, fnt, Brushes.Black, xx + ran2 + ran3, yy + suuji * (rank - 1))
                                     st1 = ""
                                 End If
+                            Else
+                                g3.DrawString(ra1, fnt, Brushes.Black, xx + ran2 - 2, yy + suuji * (rank - 1))
                             End If
                         End If
                     Else
@@ -411,6 +414,7 @@ Public Class Form63
                         ' characters. The 0.1 keeps an odd gap such as 3 bytes at 1 rather than
                         ' rounding 1.5 up to 2.
                         nanmoji1 = (nanmoji1 - 0.1) / 2
+                        If 21 + nanmoji1 > st1.Length Then nanmoji1 = st1.Length - 21
                         moji(rank) = st1.Substring(0, 21 + nanmoji1)
                     End If
                     moji1 = st1.Remove(0, 21 + nanmoji1)

@@ -96,4 +96,12 @@ Public Class Chapter1Tests
         Assert.True(Ink(f.PictureBox1.Image, 40, 80) > 50)
         Assert.Equal(0, Ink(f.PictureBox1.Image, 80, 120))
     End Sub
+
+    <Fact>
+    Sub DrawingRoutinesOfTheWindowAndTheAnswerSheet()
+        Dim f = OpenChapter(Of Form11)(1)
+        ChecksDrawingRoutines(f)
+        f.Button8.PerformClick()
+        ChecksDrawingRoutines(Opened(Of Form13)())
+    End Sub
 End Class

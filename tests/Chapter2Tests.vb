@@ -58,4 +58,12 @@ Public Class Chapter2Tests
             Assert.True(Ink(answers, y * 3 \ 4, y * 3 \ 4 + 20) > 20, "row " & y)
         Next
     End Sub
+
+    <Fact>
+    Sub DrawingRoutinesOfTheWindowAndTheAnswerSheet()
+        Dim f = OpenChapter(Of Form21)(2)
+        ChecksDrawingRoutines(f)
+        f.Button8.PerformClick()
+        ChecksDrawingRoutines(Opened(Of Form23)())
+    End Sub
 End Class

@@ -63,4 +63,12 @@ Public Class Chapter3Tests
             Assert.DoesNotMatch("(^|\D)0[ab]", f.monkotas(2))
         Next
     End Sub
+
+    <Fact>
+    Sub DrawingRoutinesOfTheWindowAndTheAnswerSheet()
+        Dim f = OpenChapter(Of Form31)(3)
+        ChecksDrawingRoutines(f)
+        f.Button8.PerformClick()
+        ChecksDrawingRoutines(Opened(Of Form33)())
+    End Sub
 End Class

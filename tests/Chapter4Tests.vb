@@ -47,4 +47,12 @@ Public Class Chapter4Tests
             Assert.True(Ink(answers, y * 3 \ 4, y * 3 \ 4 + 20) > 20, "row " & y)
         Next
     End Sub
+
+    <Fact>
+    Sub DrawingRoutinesOfTheWindowAndTheAnswerSheet()
+        Dim f = OpenChapter(Of Form41)(4)
+        ChecksDrawingRoutines(f)
+        f.Button8.PerformClick()
+        ChecksDrawingRoutines(Opened(Of Form43)())
+    End Sub
 End Class

@@ -90,4 +90,12 @@ Public Class Chapter5Tests
         Next
         Return False
     End Function
+
+    <Fact>
+    Sub DrawingRoutinesOfTheWindowAndTheAnswerSheet()
+        Dim f = OpenChapter(Of Form51)(5)
+        ChecksDrawingRoutines(f)
+        f.Button8.PerformClick()
+        ChecksDrawingRoutines(Opened(Of Form53)())
+    End Sub
 End Class

@@ -53,4 +53,12 @@ Public Class Chapter6Tests
         ' its first two characters.
         Assert.True(Ink(answers.Clone(New Rectangle(268, 345, 16, 20), answers.PixelFormat)) > 5)
     End Sub
+
+    <Fact>
+    Sub DrawingRoutinesOfTheWindowAndTheAnswerSheet()
+        Dim f = OpenChapter(Of Form61)(6)
+        ChecksDrawingRoutines(f)
+        f.Button8.PerformClick()
+        ChecksDrawingRoutines(Opened(Of Form63)())
+    End Sub
 End Class
