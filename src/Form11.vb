@@ -258,7 +258,7 @@ Public Class Form11
                         End If
                     End If
                     If suu + space <= st1.Length Then
-                        nokori = st1.Remove(0, suu + space)            '次の行と使わない文字数
+                        nokori = st1.Remove(0, suu + space - kakkko)            '次の行と使わない文字数
                         ' A comma or full stop that would start the next line is pulled onto this
                         ' one, so a line may run one character over.
                         If sLeft(nokori, 1) = "," Or sLeft(nokori, 1) = "，" Or sLeft(nokori, 1) = "。" Or sLeft(nokori, 1) = "｡" Then

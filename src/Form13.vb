@@ -142,6 +142,7 @@ Public Class Form13
         ' printed capture.
         Button1.Hide()
         Me.BackColor = Color.White
+        Me.Refresh()
         PrintForm(Me)
 
         Me.BackColor = SystemColors.Control

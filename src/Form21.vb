@@ -214,7 +214,7 @@ Public Class Form21
                     If suu + suum <= st1.Length Then
 
 
-                        notxstr = st1.Remove(0, suu + suum)
+                        notxstr = st1.Remove(0, suu + suum - kkx4)
                         ' If the next line would begin with a comma or full stop, that one mark is
                         ' moved onto this line. sLeft returns the whole string when it is shorter,
                         ' so an empty remainder is checked without an exception.

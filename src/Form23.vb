@@ -121,6 +121,7 @@ Public Class Form23
         ' printed capture.
         Button1.Hide()
         Me.BackColor = Color.White
+        Me.Refresh()
         PrintForm(Me)
 
         Me.BackColor = SystemColors.Control

@@ -123,6 +123,7 @@ Public Class Form33
         ' appears on paper.
         Button1.Hide()
         Me.BackColor = Color.White
+        Me.Refresh()
         PrintForm(Me)
         Me.BackColor = SystemColors.Control
         Button1.Show()

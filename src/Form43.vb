@@ -108,6 +108,7 @@ Public Class Form43
         ' appears on paper.
         Button1.Hide()
         Me.BackColor = Color.White
+        Me.Refresh()
         PrintForm(Me)
         Me.BackColor = SystemColors.Control
         Button1.Show()

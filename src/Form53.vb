@@ -114,6 +114,7 @@ Public Class Form53
         ' captured picture.
         Button1.Hide()
         Me.BackColor = Color.White
+        Me.Refresh()
         PrintForm(Me)
         Me.BackColor = SystemColors.Control
         Button1.Show()

@@ -139,6 +139,7 @@ Public Class Form63
         ' white first to keep them off the printout.
         Button1.Hide()
         Me.BackColor = Color.White
+        Me.Refresh()
         PrintForm(Me)
         ' Restores the system colour, not the designer's white.
         Me.BackColor = SystemColors.Control

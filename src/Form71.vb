@@ -476,6 +476,7 @@ Public Class Form71
         Dim pn As New Pen(Color.Blue, 2)
         ' Lines accumulate on zahyou until Button2 redraws the grid.
         g3.DrawCurve(pn, points, 0.5F)
+        pn.Dispose()
 
         PictureBox3.Image = zahyou
     End Sub
@@ -493,6 +494,7 @@ Public Class Form71
         Dim points() As Point = {pp1, pp2, pp3}
         Dim pn As New Pen(Color.Red, 2)
         g3.DrawCurve(pn, points, 0.5F)
+        pn.Dispose()
 
         PictureBox3.Image = zahyou
     End Sub
@@ -510,6 +512,7 @@ Public Class Form71
         Dim points() As Point = {p2_1, p2_2, p2_3}
         Dim pn As New Pen(Color.Fuchsia, 2)
         g3.DrawCurve(pn, points, 0.5F)
+        pn.Dispose()
 
         PictureBox3.Image = zahyou
     End Sub

@@ -336,6 +336,7 @@ Public Class Form72
         Dim ptn() As Point = {a, b, c}
         Dim myPen As New Pen(Color.Blue, 2)
         g3.DrawCurve(myPen, ptn, 0.5F)
+        myPen.Dispose()
         PictureBox3.Image = zahyou
     End Sub
 
@@ -348,6 +349,7 @@ Public Class Form72
         Dim ptn() As Point = {a, b, c}
         Dim myPen As New Pen(Color.Red, 2)
         g3.DrawCurve(myPen, ptn, 0.5F)
+        myPen.Dispose()
         PictureBox3.Image = zahyou
     End Sub
     Public Sub graphwrite3(a1 As Single, b1 As Single)
@@ -359,6 +361,7 @@ Public Class Form72
         Dim ptn() As Point = {a, b, c}
         Dim myPen As New Pen(Color.Fuchsia, 2)
         g3.DrawCurve(myPen, ptn, 0.5F)
+        myPen.Dispose()
         PictureBox3.Image = zahyou
     End Sub
 
@@ -409,7 +412,7 @@ Public Class Form72
                 da3 = da / low
                 fa2 = fa / low
 
-                bunx = bun(70, 0, da3, fa2, 1, "")
+                bunx = bun(70, 0, da3, fa2, 1, "0")
                 buntop = 70 + bunx
             End If
         Else

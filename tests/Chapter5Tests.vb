@@ -75,6 +75,9 @@ Public Class Chapter5Tests
         Dim g6 = Opened(Of Form72)()
         g6.Button1.PerformClick()
         Assert.True(Blue(g6.PictureBox3.Image, PointA(f)))
+        ' tyokusuki writes 1x+0y=1 as x=1, with its value.
+        g6.tyokusuki(0, 300, 1, 0, 1)
+        Assert.True(Ink(g6.canvas.Clone(New Rectangle(28, 300, 20, 50), g6.canvas.PixelFormat)) > 5)
     End Sub
 
     ''' <summary>
