@@ -124,8 +124,6 @@ Public Class Form11
                 Dim num2 As Integer
                 Dim numx As Integer
                 Dim numx2 As Integer
-                Dim numtest As Integer
-                Dim numtest2 As Integer
                 Dim numcc As Integer
 
                 noy = -1
@@ -155,7 +153,6 @@ Public Class Form11
                     Dim suuji As Integer
                     Dim num3 As Integer
                     Dim num4 As Integer
-                    Dim num5 As Integer
                     suuji = ue.Length
                     sit = ue.Substring(0, noy)
                     num1 = LenB(sit)
@@ -217,12 +214,10 @@ Public Class Form11
         Dim gy As Integer = 40
         Dim s(15) As String
         Dim nokori As String
-        Dim kari As String
         Dim r2len(15) As Integer
         Dim r1len(15) As Integer
 
         Dim space As Integer
-        Dim maru As String
         nokori = ""
         For j = 1 To 13
             Dim kakkko As Integer = 0
@@ -381,8 +376,6 @@ Public Class Form11
         Dim gy As Integer = 40
 
         Dim s(15) As String
-        Dim nokori As String
-        Dim kari As String
         Dim r2len(15) As Integer
         Dim r1len(15) As Integer
         Dim suu As Integer = 21
@@ -393,7 +386,6 @@ Public Class Form11
                 st1 = ""
                 maru = ""
                 Dim noy As Integer = -1
-                Dim noy2 As Integer
                 If s(j) IsNot Nothing Then
 
 
@@ -529,7 +521,6 @@ Public Class Form11
 
         Dim s(15) As String
         Dim nokori As String
-        Dim kari As String
         Dim r2len(15) As Integer
         Dim r1len(15) As Integer
         Dim suu As Integer = 21
@@ -589,7 +580,6 @@ Public Class Form11
 
                     Dim num1 As Integer
                     Dim num2 As Integer
-                    Dim num3 As Integer
                     Dim num4 As Integer
                     Dim num5 As Integer
                     If noy >= 0 Then

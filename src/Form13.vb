@@ -156,15 +156,12 @@ Public Class Form13
     Function bunsu3(xx As Integer, yy As Integer, ue As String, sita As String, moji As String, ika As String) As Integer
         Dim ii, jj As Integer
         Dim ii2, it As Integer
-        Dim jj2, jt As Integer
         Dim mojihaba, ikahaba, kakkohaba As Integer
         Dim fy1 As Integer
         Dim uex As Integer
-        Dim its As Integer
-        Dim i, j, k, m As Integer
+        Dim i, j, k As Integer
         Dim ue0 As String
         Dim ue2, sita2 As String
-        Dim st As String
 
         ii = ue.Length
         jj = sita.Length
@@ -304,7 +301,7 @@ Public Class Form13
     ''' </summary>
     Sub sikibun4(xx As Integer, yy As Integer, st1 As String)
         Dim s(15) As String
-        Dim s2, s3, s4, s5, s6, s7, s8, s9 As String
+        Dim s2, s3, s4, s5, s6, s7 As String
         Dim han(15) As Integer
         Dim h2(15) As Integer
         Dim ii As Integer
@@ -488,16 +485,16 @@ Public Class Form13
     Sub sikibun3(xx As Integer, yy As Integer, st1 As String)
         '１３行４０文字ずつに分けて1行４０文字にする
         Dim s(15) As String
-        Dim s2, s3, s4, s5, s6, kz As String
+        Dim s2, s3, s4, s5, kz As String
         Dim han(15) As Integer
         Dim h2(15) As Integer
         Dim ii, ii2 As Integer
         Dim yg2 As Integer
         Dim uex2(15) As Integer
         Dim uex0 As Integer
-        Dim uex, uex01 As Integer
+        Dim uex01 As Integer
         Dim i, j, yk3, yk4 As Integer
-        Dim yg, yk, yk2, yk22 As Integer
+        Dim yg, yk2, yk22 As Integer
 
         yk2 = 40
         ' st1 must not be Nothing, because Length is read before any check. An empty string draws
@@ -692,7 +689,7 @@ Public Class Form13
         uue = ustr.Length
         ssi = sstr.Length
 
-        Dim st1, st2 As String
+        Dim st1 As String
         Dim mojihaba, mojihaba2 As Integer
         ' Each digit, and a minus sign, counts as 18 px. For ue 3 and si 12, the line is 45 px
         ' long and the numerator is shifted 9 px to centre it.
@@ -722,7 +719,7 @@ Public Class Form13
 
     End Sub
     Private Sub Form13_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim xx, yy, kx, yg, ix, jj As Integer
+        Dim yy, kx As Integer
         ' Form11's arrays must be filled before this form loads. Indexes 1 to 20 are copied, and
         ' index 0 is not used.
         For ii = 1 To 20

@@ -199,10 +199,10 @@ aa:
     End Function
     Sub nakabun2(ByVal xx As Integer, ByVal yy As Integer, ByVal st1 As String, ByVal suu As Integer)
         Dim st(15) As String
-        Dim st2, xs, x1, x2, x22, x3, x4, x5, x6, x7, x8, x9 As String
+        Dim st2, xs, x1, x2, x22, x3 As String
         Dim idou3, idou22 As Integer
         Dim lb(15), rb(15) As Integer
-        Dim idou5, idou6, idou7, idou8, idou9, idou10, idou11, idou12, idou13, idou14, idou15, idou16, xy As Integer
+        Dim idou5, idou7, idou9, idou13, xy As Integer
         Dim idou, nn1, dd1, suuu, suuu2, lb1, rb1 As Integer
         Dim kai As Integer = 40
 
@@ -373,10 +373,10 @@ aa:
     ''' </summary>
     Sub sikibun4(ByVal xx As Integer, ByVal yy As Integer, ByVal st1 As String)
         Dim st(15) As String
-        Dim st2, xs, x1, x2, x22, x3, x4, x5, x6, x7, x8, x9 As String
-        Dim idou3, idou22 As Integer
+        Dim xs, x1, x2, x22, x3, x4, x5 As String
+        Dim idou3 As Integer
         Dim lb(15), rb(15) As Integer
-        Dim idou5, idou6, idou7, idou8, idou9, idou10, idou11, idou12, idou13, idou14, idou15, idou16 As Integer
+        Dim idou5, idou7, idou9, idou10, idou11, idou13, idou14 As Integer
         Dim idou, nn1, dd1, suuu, suuu2, suuu3, lb1, rb1, rb2 As Integer
         Dim kai As Integer = 40
 
@@ -516,10 +516,10 @@ aa:
     ''' </summary>
     Sub sikibun3(ByVal xx As Integer, ByVal yy As Integer, ByVal st1 As String)
         Dim st(15) As String
-        Dim st2, xs, x1, x2, x22, x3, x4, x5, x6, x7, x8, x9 As String
+        Dim st2, xs, x1, x2, x22, x3 As String
         Dim idou3, idou22 As Integer
         Dim lb(15), rb(15) As Integer
-        Dim idou5, idou6, idou7, idou8, idou9, idou10, idou11, idou12, idou13, idou14, idou15, idou16 As Integer
+        Dim idou5, idou7, idou9, idou13 As Integer
         Dim idou, nn1, dd1, suuu, suuu2, lb1, rb1 As Integer
         Dim kai As Integer = 40
 
@@ -644,10 +644,10 @@ aa:
     ''' </summary>
     Sub siki(ByVal xx As Integer, ByVal yy As Integer, ByVal st1 As String)
         Dim st(15) As String
-        Dim st2, xs, x1, x2, x22, x3, x4, x5, x6, x7, x8, x9 As String
+        Dim st2, xs, x1, x2, x22, x3 As String
         Dim idou3, idou22 As Integer
         Dim lb(15), rb(15) As Integer
-        Dim idou5, idou6, idou7, idou8, idou9, idou10, idou11, idou12, idou13, idou14, idou15, idou16 As Integer
+        Dim idou5, idou7, idou9, idou13 As Integer
         Dim idou, nn1, dd1, suuu, suuu2, lb1, rb1 As Integer
         Dim kai As Integer = 40
 
@@ -797,14 +797,9 @@ aa:
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
 
-        Dim tenda, tendb, tendc, monpr1, monpr2, monpr3 As String
-        Dim a, tmp2a, b, tmp2b, a2, a3 As Integer
+        Dim tenda, tendb, tendc, monpr1, monpr2 As String
+        Dim a, tmp2a, b, tmp2b As Integer
         Dim c3 As Integer
-        Dim c1 As Integer
-        Dim c2 As Integer
-        Dim c12 As Integer
-        Dim c22 As Integer
-        Dim b1 As Integer
         Dim b2 As Integer
 
         ' x lies in -8..9 and y differs from it, and neither is 0, which would leave the system in a
@@ -891,9 +886,9 @@ aa:
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
 
-        Dim tenda, tendb, tendc, monpr1, monpr2, monpr3, monok As String
-        Dim a1, b1, x, y, c, a0, b0 As Integer
-        Dim a2, a3, b2, b3, c2 As Integer
+        Dim tenda As String
+        Dim a1, b1, c, a0, b0 As Integer
+        Dim a2, b2, c2 As Integer
 
 
 
@@ -959,9 +954,9 @@ aa:
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
 
-        Dim tenda, tendd As String
-        Dim a1, a0, a2, b0, b1, b2, b3, b4 As Integer
-        Dim a1a, a1b, b1a, b1b, cc As Integer
+        Dim tenda As String
+        Dim a1, a0, b0, b1 As Integer
+        Dim a1a, a1b, b1a, b1b As Integer
 
         a1 = rnd.Next(2, 10)
         Do
@@ -999,7 +994,7 @@ aa:
         PictureBox3.Image = img3
 
         Dim tenda As String
-        Dim a2, b2, a3, b3 As Integer
+        Dim a2, b2, a3 As Integer
         Dim tensyu As Integer
 
         ' b2 rectangles side by side make a square, so the length a3 is b2 times the width a2.
@@ -1041,7 +1036,7 @@ aa:
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
 
-        Dim tenda, ot1, ot2 As String
+        Dim tenda, ot2 As String
         Dim b5, c5, d5, e5, f5 As Integer
         Dim g5, h5 As Integer
         Dim chokuri As Integer
@@ -1105,10 +1100,10 @@ aa:
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
 
-        Dim tenda, ot1, ot2 As String
-        Dim a1, a2, b1, b2, c1, c2 As String
+        Dim tenda As String
+        Dim a1, a2, b1, b2, c1 As String
         Dim x, y, z As Integer
-        Dim a6, b6, c6, d6, e6, f6, g6, h6 As Integer
+        Dim a6, b6 As Integer
 
 
         a1 = ""

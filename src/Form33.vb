@@ -140,7 +140,7 @@ Public Class Form33
         Dim ka As Integer
         Dim ny As Integer, no As Integer, vam As Integer, vp As Integer
         Dim ue1 As String, ue2 As String, ue3 As String
-        Dim kaz As Integer, kan As Integer, kap As Integer, kal As Integer, kay As Integer, kapy As Integer
+        Dim kaz As Integer, kap As Integer, kal As Integer, kapy As Integer
 
         ue1 = ""
         ue2 = ""
@@ -268,15 +268,13 @@ Public Class Form33
         Dim bumb(15) As String
         Dim ub As Integer
         Dim ue1 As String, ue2 As String, ue3 As String, ue4 As String, ue5 As String, ue6 As String
-        Dim su As Integer, sup As Integer, su1 As Integer, su2 As Integer, su3 As Integer
+        Dim su1 As Integer, su2 As Integer, su3 As Integer
         Dim su1p As Integer, su2p As Integer, su3p As Integer
         Dim ny1 As Integer, ny2 As Integer, ny3 As Integer, nw2 As Integer
-        Dim s1 As Integer, s2 As Integer, s3 As Integer, s4 As Integer, sy As Integer
-        Dim dy As Integer
         Dim ka1(15) As Integer, ka2(15) As Integer, hn1 As Integer, ou1 As String
         Dim yazu As Integer
         Dim nx As Integer
-        Dim nom As Integer, ny As Integer
+        Dim nom As Integer
         Dim ue As Integer, vam As Integer
         yazu = 40
         For ub = 1 To 1
@@ -437,16 +435,15 @@ Public Class Form33
 
         Dim bumb(15) As String
         Dim ub As Integer
-        Dim ue1 As String, ue2 As String, ue3 As String, ue4 As String, ue5 As String
+        Dim ue1 As String, ue2 As String, ue3 As String, ue4 As String
 
-        Dim su As Integer, sup As Integer, su1 As Integer, su2 As Integer, su3 As Integer
-        Dim su1p As Integer, su2p As Integer, su3p As Integer
-        Dim ny1 As Integer, ny2 As Integer, ny3 As Integer, nw2 As Integer
-        Dim s1 As Integer, s2 As Integer, s3 As Integer, s4 As Integer, sy As Integer
+        Dim su1 As Integer, su2 As Integer
+        Dim su1p As Integer, su2p As Integer
+        Dim ny1 As Integer, ny2 As Integer, nw2 As Integer
 
         Dim ka1(15) As Integer, ka2(15) As Integer, hn1 As Integer, ou1 As String
         Dim yazu As Integer
-        Dim n1 As Integer, ya As String
+        Dim ya As String
         Dim ny As Integer
         Dim ue As Integer, vam As Integer
         Dim kara As Integer
@@ -683,8 +680,7 @@ Public Class Form33
         Dim pays As String
         Dim kazu As Integer = uet.Length
         Dim kazu2 As Integer = site.Length
-        Dim su As Integer, suhon As Integer, sihon As Integer
-        Dim pay As Integer
+        Dim su As Integer, suhon As Integer
         Dim hase As Integer
         su = kazu * 18
         suhon = kazu2 * 18

@@ -180,10 +180,10 @@ Public Class Form41
         PictureBox3.Image = img3
     End Function
     Public Sub nakabun2(ByVal xx As Integer, ByVal yy As Integer, ByVal st1 As String, ByVal suu As Integer)
-        Dim stx(15), stb, stc, std, ste, stf, stx4 As String
+        Dim stx(15), stb, stc, std, ste, stf As String
         Dim leng(15), leng2(15) As Integer
-        Dim lenc, len2, len3, lenb4 As Integer
-        Dim i, j, k, l, m, n, n1, n2, n3, n4, n5, ss, hindex, px As Integer
+        Dim lenc, len2, lenb4 As Integer
+        Dim i, m, n, n1, n2, n3, n4, n5, ss, hindex, px As Integer
         Dim gg As Integer = 40
         stb = ""
         For i = 1 To 13
@@ -322,10 +322,10 @@ Public Class Form41
     ''' Draws st1 as one line on the answer image, putting up to three x/y letters in italics.
     ''' </summary>
     Public Sub sikibun4(ByVal xx As Integer, ByVal yy As Integer, ByVal st1 As String)
-        Dim stx(15), stb, stc, std, ste, stf, stx4 As String
+        Dim stx(15), stc, std, ste, stf, stx4 As String
         Dim leng(15), leng2(15) As Integer
         Dim lenc, len2, len3, lenb4 As Integer
-        Dim i, j, k, l, m, n, n1, n2, n3, n4, n5, ss, hindex, px As Integer
+        Dim i, n, n1, n2, n3, n4, n5, hindex, px As Integer
         Dim gg As Integer = 40
         For i = 1 To 1
             If st1.Length > 0 Then
@@ -455,7 +455,7 @@ Public Class Form41
         Dim stx(15), stb, stc, std, ste, stf As String
         Dim leng(15), leng2(15) As Integer
         Dim lenc, len2, lenb4 As Integer
-        Dim i, j, k, l, m, n, n1, n2, n3, n4, n5, ss, hindex, px As Integer
+        Dim i, m, n, n1, n2, n3, n4, n5, hindex, px As Integer
         Dim gg As Integer = 40
         For i = 1 To 13
             If st1.Length > 0 Then
@@ -571,7 +571,7 @@ Public Class Form41
         Dim stx(15), stb, stc, std, ste, stf As String
         Dim leng(15), leng2(15) As Integer
         Dim lenc, len2, lenb4 As Integer
-        Dim i, j, k, l, m, n, n1, n2, n3, n4, n5, ss, hindex, px As Integer
+        Dim i, m, n, n1, n2, n3, n4, n5, hindex, px As Integer
         Dim gg As Integer = 40
         For i = 1 To 13
             If st1.Length > 0 Then
@@ -1019,7 +1019,7 @@ Public Class Form41
         monnum = 4
 
         Dim bunsyou As String
-        Dim ten, ten2, syou, syou2, yy, yy2, hru As Integer
+        Dim ten, syou, yy, yy2, hru As Integer
 
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
@@ -1083,7 +1083,7 @@ Public Class Form41
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
 
-        Dim hayaru2, hashiru2, jikan, hayaru1, hashiru1, hbun, sbun As Integer
+        Dim jikan As Integer
         Dim jikan1, hayaruh, hashiruh As Integer
         hayaru = rnd.Next(6, 10) * 10
         hashiru = rnd.Next(11, 20) * 10
@@ -1091,7 +1091,7 @@ Public Class Form41
         kyori = ""
 
         jikan = 12
-        Dim kahen, kahen2, ynasi, ynasi2 As Integer
+        Dim ynasi, ynasi2 As Integer
         ' jikan is first tested at 13 and rises until both hayaru*jikan and hashiru*jikan divide
         ' by the speed difference. Past 60 the speeds are redrawn and the count restarts. Speeds
         ' 60 and 120 accept 13 at once.
@@ -1157,7 +1157,7 @@ Public Class Form41
         monnum = 6
 
         Dim bunsyou, hzyosei1, h10, zyo10 As String
-        Dim hdan, zyodan, nen, ahdan, azdan As Integer
+        Dim hdan, zyodan, ahdan, azdan As Integer
 
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3

@@ -234,7 +234,7 @@ Public Class Form43
         Dim stx(15), stb, stc, std, ste, stf As String
         Dim leng(15), leng2(15) As Integer
         Dim lenc, len2, lenb4 As Integer
-        Dim i, j, k, l, m, n, n1, n2, n3, n4, n5, ss, hindex, px As Integer
+        Dim i, m, n, n1, n2, n3, n4, n5, hindex, px As Integer
         Dim gg As Integer = 40
         For i = 1 To 13
             If st1.Length > 0 Then

@@ -192,26 +192,19 @@ Public Class Form51
         Dim st(15) As String
         Dim str As String
         Dim st1sita As String
-        Dim st1sita2 As String
-        Dim addue As String
         Dim adds1 As Integer
         Dim adds2 As Integer
         Dim addsitaLen(15) As Integer
         Dim addueLen(15) As Integer
         Dim s1len As Integer
-        Dim ind As Integer
         Dim ind2 As Integer
         Dim s1len2 As Integer
-        Dim ind3 As Integer
-        Dim ind4 As Integer
         Dim s1sita, str2 As String
         Dim stp, stp2 As String
-        Dim stpLen, stp2Len As Integer
+        Dim stpLen As Integer
         Dim st1len2 As Integer
-        Dim LenIdx, LenIdx2 As Integer
         Dim hosei, hosei2 As Integer
         Dim yokaku As Integer = 40
-        Dim sakai As Integer
         Dim xind As Integer
         str = ""
         For ddi As Integer = 1 To 13
@@ -348,33 +341,24 @@ Public Class Form51
     End Sub
     Public Sub sikibun4(ByVal xx As Integer, ByVal yy As Integer, ByVal st1 As String)
     Dim st(15) As String
-    Dim str As String
     Dim st1sita As String
-    Dim st1sita2 As String
-    Dim addue As String
     Dim adds1 As Integer
     Dim adds2 As Integer
     Dim addsitaLen(15) As Integer
     Dim addueLen(15) As Integer
     Dim s1len As Integer
-    Dim ind As Integer
     Dim ind2 As Integer
     Dim s1len2 As Integer
-    Dim ind3 As Integer
-    Dim ind4 As Integer
     Dim s1sita, str2 As String
     Dim stp, stp2 As String
-    Dim stpLen, stp2Len As Integer
+    Dim stpLen As Integer
     Dim st1len2 As Integer
-    Dim LenIdx, LenIdx2 As Integer
     Dim hosei, hosei2 As Integer
     Dim yokaku As Integer = 40
-    Dim sakai As Integer
 
         For ddi As Integer = 1 To 1
             If st1.Length > 0 Then
                 st(ddi) = st1
-                Dim bLen As Integer
                 Dim idx, idy, ind3k, ind4k, ind5k, ind6k As Integer
                 str2 = ""
                 ind2 = -1
@@ -556,26 +540,19 @@ End Sub
         Dim st(15) As String
         Dim str As String
         Dim st1sita As String
-        Dim st1sita2 As String
-        Dim addue As String
         Dim adds1 As Integer
         Dim adds2 As Integer
         Dim addsitaLen(15) As Integer
         Dim addueLen(15) As Integer
         Dim s1len As Integer
-        Dim ind As Integer
         Dim ind2 As Integer
         Dim s1len2 As Integer
-        Dim ind3 As Integer
-        Dim ind4 As Integer
         Dim s1sita As String
         Dim stp, stp2 As String
-        Dim stpLen, stp2Len As Integer
+        Dim stpLen As Integer
         Dim st1len2 As Integer
-        Dim LenIdx, LenIdx2 As Integer
         Dim hosei, hosei2 As Integer
         Dim yokaku As Integer = 40
-        Dim sakai As Integer
         For ddi As Integer = 1 To 13
             If st1.Length > 0 Then
                 If st1.Length > 21 Then
@@ -704,26 +681,19 @@ End Sub
         Dim st(15) As String
         Dim str As String
         Dim st1sita As String
-        Dim st1sita2 As String
-        Dim addue As String
         Dim adds1 As Integer
         Dim adds2 As Integer
         Dim addsitaLen(15) As Integer
         Dim addueLen(15) As Integer
         Dim s1len As Integer
-        Dim ind As Integer
         Dim ind2 As Integer
         Dim s1len2 As Integer
-        Dim ind3 As Integer
-        Dim ind4 As Integer
         Dim s1sita As String
         Dim stp, stp2 As String
-        Dim stpLen, stp2Len As Integer
+        Dim stpLen As Integer
         Dim st1len2 As Integer
-        Dim LenIdx, LenIdx2 As Integer
         Dim hosei, hosei2 As Integer
         Dim yokaku As Integer = 40
-        Dim sakai As Integer
         For ddi As Integer = 1 To 13
             If st1.Length > 0 Then
                 If st1.Length > 21 Then
@@ -1237,8 +1207,8 @@ End Sub
     End Sub
     Public Sub mon5()
         monnum = 5
-        Dim s1, s2, s3 As String
-        Dim ss1, ss2, ss3, ss4 As String
+        Dim s1 As String
+        Dim ss3 As String
         Dim ss5, ss6 As String
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
@@ -1265,7 +1235,7 @@ End Sub
         a1 = ny1 - ny2
         b1 = nx2
         d1 = ny1 * nx2
-        Dim ax1, bx1, dx1, ax2, bx2 As String
+        Dim ax1, bx1, ax2, bx2 As String
         Dim n As Integer = 1
 
         ' Only divisors up to 10 are tried, so a common factor above 10 stays. Example: 4, -6, -30
@@ -1439,8 +1409,8 @@ End Sub
     End Sub
     Public Sub mon6()
         monnum = 6
-        Dim s1, s2, s3 As String
-        Dim ss1, ss2, ss3, ss4 As String
+        Dim s1 As String
+        Dim ss3 As String
         Dim ss5, ss6 As String
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
@@ -1471,7 +1441,7 @@ End Sub
         a1 = ny1 - ny2
         b1 = nx2 - nx1
         d1 = nx1 * (ny1 - ny2) + ny1 * (nx2 - nx1)
-        Dim ax1, bx1, dx1, ax2, bx2 As String
+        Dim ax1, bx1, ax2, bx2 As String
         Dim n As Integer = 1
 
         For ii As Integer = 1 To 10

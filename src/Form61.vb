@@ -80,7 +80,6 @@ Public Class Form61
                            ByVal moji As String, ByVal ika As String) As Integer
         Dim a As Integer = ue.Length
         Dim b As Integer = sita.Length
-        Dim c As Integer
         Dim d As Integer
         Dim e As Integer
         Dim f As Integer
@@ -120,7 +119,6 @@ Public Class Form61
         Dim k1 As Integer
         Dim k2 As Integer
         Dim k5 As Integer
-        Dim k6 As Integer
         Dim k3 As String
         Dim k4 As String
         Dim k7 As String = ""
@@ -229,14 +227,7 @@ ccc:
         Dim xxb As Integer
         Dim yyb As Integer
         Dim xxybun As Integer
-        Dim kazu As Integer
-        Dim k1 As String
-        Dim k2 As Integer
-        Dim k3 As Integer
-        Dim k4 As Integer
 
-        Dim aa As Integer
-        Dim bb As Integer
         Dim yy_a As Integer = 40
 
         mojib = ""
@@ -412,19 +403,11 @@ ccc:
         Dim mojid As String
         Dim mojie As String
         Dim mojif As String
-        Dim moji1 As Integer
-        Dim moji2 As Integer
         Dim moji3(15) As Integer
         Dim moji4(15) As Integer
-        Dim Lb As Integer
-        Dim Lb1 As Integer
         Dim xbun As Integer
-        Dim ybun As Integer
-        Dim xybun As Integer
         Dim xxb As Integer
         Dim yyb As Integer
-        Dim xxybun As Integer
-        Dim kazu As Integer
         Dim k1 As String
         Dim k2 As Integer
         Dim k3 As Integer
@@ -437,8 +420,6 @@ ccc:
         Dim k9 As Integer
         Dim k10 As Integer
 
-        Dim aa As Integer
-        Dim bb As Integer
         Dim yy_a As Integer = 40
 
 
@@ -618,8 +599,6 @@ ccc:
         Dim xxa As Integer
         Dim xxb As Integer
         Dim yyb As Integer
-        Dim xxybun As Integer
-        Dim kazu As Integer
         Dim yy_a As Integer = 40
 
 
@@ -771,8 +750,6 @@ ccc:
         Dim xxa As Integer
         Dim xxb As Integer
         Dim yyb As Integer
-        Dim xxybun As Integer
-        Dim kazu As Integer
         Dim yy_a As Integer = 40
 
 
@@ -1098,7 +1075,6 @@ ccc:
         Dim zikanhu1 As Integer
         Dim zikanbyou As Integer
         Dim zikan2 As Integer
-        Dim zikan1 As Integer
         ' Speed in km/h times minutes equals 60 times km, so zikankiti is 60 times the walking
         ' distance. Dividing it by saisyo gives the walking minutes. The loop keeps only cases
         ' where minutes*100 is an integer. With these ranges zikankiti is at least 360 - 300 = 60,

@@ -160,7 +160,7 @@ Public Class Form63
             bun = uelen * 14 - 9
         Else
             If uelen >= sitalen Then
-                Dim i As Integer, j As Integer, ix As Integer, jx As Integer, k As Integer, l As Integer, ni As Integer, ni2 As Integer
+                Dim i As Integer, ix As Integer, jx As Integer, k As Integer, l As Integer, ni As Integer, ni2 As Integer
                 Dim moji0 As String, moji1 As String
                 Dim mojix = ""
                 Dim ixue As Integer
@@ -261,8 +261,7 @@ Public Class Form63
         Dim moji(15) As String
         Dim ra0 As String, ra1 As String, ra2 As String, ra3 As String, ra4 As String, ra5 As String
         Dim ran0 As Integer, ran1 As Integer, ran2 As Integer, ran3 As Integer, ran4 As Integer, ran5 As Integer
-        Dim i As Integer, j As Integer, ix As Integer, jx As Integer, ixue As Integer, ksu As Integer, rabun As Integer
-        Dim moji1 As String
+        Dim ix As Integer, jx As Integer, ixue As Integer, ksu As Integer, rabun As Integer
         Dim mojix As String
         Dim suuji As Integer = 40
         Dim nanmoji0(15) As Integer, rank0(15) As Integer
@@ -392,9 +391,9 @@ Public Class Form63
     ''' </summary>
     Public Sub sikibun3(ByVal xx As Integer, ByVal yy As Integer, ByVal st1 As String) '文章題の式を作る
         Dim moji(15) As String
-        Dim ra0 As String, ra1 As String, ra2 As String, ra3 As String, ra4 As String
+        Dim ra0 As String, ra1 As String, ra2 As String, ra3 As String
         Dim ran0 As Integer, ran1 As Integer, ran2 As Integer, ran3 As Integer
-        Dim i As Integer, j As Integer, ix As Integer, jx As Integer, ixue As Integer, ksu As Integer, rabun As Integer
+        Dim ix As Integer, jx As Integer, ixue As Integer, rabun As Integer
         Dim moji1 As String
         Dim mojix As String
         Dim suuji As Integer = 40
@@ -610,7 +609,7 @@ Public Class Form63
         Dim u As String, s As String
         Dim uelen As Integer, silen As Integer
         Dim uew As Integer, siw As Integer
-        Dim s2 As Integer, s3 As Integer
+        Dim s2 As Integer
         Dim pais As String
 
         u = ue.ToString
