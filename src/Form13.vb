@@ -213,13 +213,13 @@ Public Class Form13
                     ' minus uex counts the full-width characters before the letter, and 2*uex
                     ' minus it counts the half-width ones. j allows 27.25 px per full-width and
                     ' 14.3 px per half-width character. i adds one full-width slot for the letter,
-                    ' less 8 px. For the prefix "3": j = 14 and i = CInt(33.55) = 34.
+                    ' less 8 px. For the prefix "3": j = 14 and i = 33.55, stored as 34.
                     it = LenB(ue2)
 
                     '指数xy文字を前半に入れる
 
-                    j = CInt(27.25 * (it - uex) + 14.3 * (2 * uex - it))
-                    i = CInt(27.25 * (it - uex + 1) + 14.3 * (2 * uex - it) - 8.0)
+                    j = 27.25 * (it - uex) + 14.3 * (2 * uex - it)
+                    i = 27.25 * (it - uex + 1) + 14.3 * (2 * uex - it) - 8.0
                     g3.DrawString(ue2, fnt, Brushes.Black, xx + 0, yy + 0)
                     ' Only the earliest x or y is drawn in the italic font, raised 6 px. The rest
                     ' of ue goes out in the regular font.
@@ -235,8 +235,8 @@ Public Class Form13
                     End If
 
                     '分母
-                    it = CInt(14 * (ii - jj) / 2)  'xy文字の座標
-                    ' it now centres the denominator. For ii 3 and jj 1, the offset is CInt(14) =
+                    it = 14 * (ii - jj) / 2  'xy文字の座標
+                    ' it now centres the denominator. For ii 3 and jj 1, the offset is
                     ' 14.
                     mojihaba = ii * 14
                     g3.DrawString(sita, fnt, Brushes.Black, xx + it, yy + 28)
@@ -246,7 +246,7 @@ Public Class Form13
                 Else
                     'xy指数を含んでいない
                     g3.DrawString(ue, fnt, Brushes.Black, xx + 1, yy + 0)
-                    it = CInt(14 * (ii - jj) / 2)  'xy文字の座標
+                    it = 14 * (ii - jj) / 2  'xy文字の座標
                     g3.DrawString(sita, fnt, Brushes.Black, xx + it, yy + 28)
 
                     mojihaba = ii * 14
@@ -257,7 +257,7 @@ Public Class Form13
                 '分子より分母が大きいとき
 
                 g3.DrawString(sita, fnt, Brushes.Black, xx + 1, yy + 28)
-                it = CInt(14 * (jj - ii) / 2)  'xy文字の座標
+                it = 14 * (jj - ii) / 2  'xy文字の座標
                 ' Only a numerator that is exactly "x" or "y" is italic here, so "2x" is drawn in
                 ' the regular font.
                 If (ue = "x") Then
@@ -352,8 +352,8 @@ Public Class Form13
                     If uex >= 0 Then
                         s2 = s(ii).Substring(0, uex)
                         yg2 = LenB(s2)
-                        yk = CInt(27.25 * (yg2 - uex) + 14.3 * (2 * uex - yg2))
-                        i = CInt(27.25 * (yg2 - uex + 1) + 14.3 * (2 * uex - yg2) - 8.0)
+                        yk = 27.25 * (yg2 - uex) + 14.3 * (2 * uex - yg2)
+                        i = 27.25 * (yg2 - uex + 1) + 14.3 * (2 * uex - yg2) - 8.0
                         g3.DrawString(s2, fnt, Brushes.Black, xx + 0, yy + yk2 * (ii - 1))
                         g3.DrawString(kz, fntcc, Brushes.Black, xx + yk + 1, yy + yk2 * (ii - 1) - 6)
 
@@ -395,8 +395,8 @@ Public Class Form13
                                 '引数指数より前を表示する
                                 yk22 = LenB(s4)
                                 '符号無しの時
-                                yk3 = CInt(27.25 * (yk22 - uex0) + 14.3 * (2 * uex0 - yk22))
-                                j = CInt(27.25 * (yk22 - uex0 + 1) + 14.3 * (2 * uex0 - yk22) - 8.0)
+                                yk3 = 27.25 * (yk22 - uex0) + 14.3 * (2 * uex0 - yk22)
+                                j = 27.25 * (yk22 - uex0 + 1) + 14.3 * (2 * uex0 - yk22) - 8.0
 
                                 g3.DrawString(s4, fnt, Brushes.Black, xx + i, yy + yk2 * (ii - 1))
                                 g3.DrawString(kz, fntcc, Brushes.Black, xx + i + yk3 + 1, yy + yk2 * (ii - 1) - 6)
@@ -441,8 +441,8 @@ Public Class Form13
                                         '指数より前を表示する
                                         yk22 = LenB(s6)
                                         '符号無しの時
-                                        yk4 = CInt(27.25 * (yk22 - uex3) + 14.3 * (2 * uex3 - yk22))
-                                        h2(ii) = CInt(27.25 * (yk22 - uex3 + 1) + 14.3 * (2 * uex3 - yk22) - 8.0)
+                                        yk4 = 27.25 * (yk22 - uex3) + 14.3 * (2 * uex3 - yk22)
+                                        h2(ii) = 27.25 * (yk22 - uex3 + 1) + 14.3 * (2 * uex3 - yk22) - 8.0
 
                                         g3.DrawString(s6, fnt, Brushes.Black, xx + i + j, yy + yk2 * (ii - 1))
                                         g3.DrawString(kz, fntcc, Brushes.Black, xx + i + j + yk4 + 1, yy + yk2 * (ii - 1) - 6)
@@ -512,13 +512,13 @@ Public Class Form13
                     ii2 = 0
                     If han(ii) <= 40 Then
                         ' A row aims at 42 Shift_JIS bytes. With 21 half-width characters, han is
-                        ' 21, ii2 becomes 21 and then CInt(10.45) = 10, so the row holds 31
+                        ' 21, ii2 becomes 21 and then 10.45, stored as 10, so the row holds 31
                         ' characters. With 21 full-width characters, han is 42, which is above 40,
                         ' so the row stays at 21. The 0.1 makes an odd gap round down, so 23 gives
                         ' 11, not 12.
                         ii2 = 42 - han(ii)
                         '奇数なら数を大きく偶数なら数を小さく
-                        ii2 = CInt((ii2 - 0.1) / 2)
+                        ii2 = (ii2 - 0.1) / 2
                         If 21 + ii2 > st1.Length Then ii2 = st1.Length - 21
                         s(ii) = st1.Substring(0, 21 + ii2)
                     End If
@@ -581,11 +581,11 @@ Public Class Form13
 
                         yg2 = LenB(s2)
                         '符号無しの時
-                        yk3 = CInt(27.25 * (yg2 - ii2) + 14.3 * (2 * ii2 - yg2))
+                        yk3 = 27.25 * (yg2 - ii2) + 14.3 * (2 * ii2 - yg2)
                         ' This uses the same width rule as bunsu3. For the prefix "12", yk3 =
-                        ' CInt(28.6) = 29 and i = CInt(47.85) = 48, which is where the text after
+                        ' 28.6, stored as 29, and i = 47.85, stored as 48, which is where the text after
                         ' the letter starts.
-                        i = CInt(27.25 * (yg2 - ii2 + 1) + 14.3 * (2 * ii2 - yg2) - 8.0)
+                        i = 27.25 * (yg2 - ii2 + 1) + 14.3 * (2 * ii2 - yg2) - 8.0
                         '方程式式の指数の手前を表示 
                         g3.DrawString(s2, fnt, Brushes.Black, xx + 0, yy + yk2 * (ii - 1))
                         '肩の指数を表示
@@ -632,8 +632,8 @@ Public Class Form13
 
                                 yk22 = LenB(s4)
                                 '符号無しの時
-                                yk4 = CInt(27.25 * (yk22 - uex0) + 14.3 * (2 * uex0 - yk22))
-                                j = CInt(27.25 * (yk22 - uex0 + 1) + 14.3 * (2 * uex0 - yk22) - 8.0)
+                                yk4 = 27.25 * (yk22 - uex0) + 14.3 * (2 * uex0 - yk22)
+                                j = 27.25 * (yk22 - uex0 + 1) + 14.3 * (2 * uex0 - yk22) - 8.0
 
                                 g3.DrawString(s4, fnt, Brushes.Black, xx + i, yy + yk2 * (ii - 1))
                                 g3.DrawString(kz, fntcc, Brushes.Black, xx + i + yk4 + 1, yy + yk2 * (ii - 1) - 6)
