@@ -532,8 +532,7 @@ Public Class Form11
                     r2len(j) = LenB(s(j))
 
                     Dim space As Integer = 0
-                    ' 40 is 2*suu-2, the same threshold nakabun2 uses.
-                    If r2len(j) <= 40 Then
+                    If r2len(j) <= (suu * 2) - 2 Then
                         space = (suu * 2) - (r2len(j))
                         space = (space - 0.1) / 2
                         If suu + space > st1.Length Then space = st1.Length - suu
@@ -672,7 +671,6 @@ Public Class Form11
         Dim nnum As Integer
         Dim knum As Integer
         Dim jnum As Integer
-        Dim mo As Integer
         ' Random.Next excludes its upper bound, so this gives 10 to 20.
         Anum = rnd.Next(10, 21)
         Do
@@ -692,8 +690,7 @@ Public Class Form11
         mondai = "　ある中学校の２年生" + knum.ToString + "人が，班に分かれ老人ホームでボランティアをすることになった。" + mnum.ToString + "人の班と" + nnum.ToString + "人の班で合計" + jnum.ToString + "の班をつくるとき，" + mnum.ToString + "人の班をx班，" + nnum.ToString + "人の班をy班として連立方程式をつくり，それぞれの班の人数を求めなさい。"
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g.DrawString("１.", fnt, Brushes.Black, 0, 0)
-        mo = 20
-        nakabun2(20, 0, mondai, mo)
+        nakabun2(20, 0, mondai, 20)
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         mon2()
@@ -708,7 +705,6 @@ Public Class Form11
         Dim sagen As String
         Dim nnum As Integer
         Dim knum As Integer
-        Dim mo As Integer
         Anum = rnd.Next(15, 31)
         Do
             Bnum = rnd.Next(20, 41)
@@ -732,8 +728,7 @@ Public Class Form11
         mondai = "　ある動物園にいる亀の数はフラミンゴの数より" + sagen + "また，亀とフラミンゴの足の数を数えたら" + knum.ToString + "本であった。亀をx匹，フラミンゴをy羽として連立方程式をつくり亀とフラミンゴの数を求めなさい。"
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g.DrawString("２.", fnt, Brushes.Black, 0, 0)
-        mo = 20
-        nakabun2(20, 0, mondai, mo)
+        nakabun2(20, 0, mondai, 20)
     End Sub
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         mon3()
@@ -749,7 +744,6 @@ Public Class Form11
         Dim nnum As Integer
         Dim knum As Integer
         Dim jnum As Integer
-        Dim mo As Integer
         mnum = rnd.Next(2, 5)
         Do
             nnum = rnd.Next(3, 6)
@@ -767,8 +761,7 @@ Public Class Form11
         mondai = "　１個" + Anum.ToString + "円のシュークリームと１個" + Bnum.ToString + "円のケーキを合わせて" + jnum.ToString + "個買ったところ，代金の合計は" + knum.ToString + "円になった。シュークリームをx個，ケーキをy個として連立方程式をつくりシュークリームとケーキの個数を求めなさい。" + vbNewLine + vbNewLine
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g.DrawString("３.", fnt, Brushes.Black, 0, 0)
-        mo = 20
-        nakabun2(20, 0, mondai, mo)
+        nakabun2(20, 0, mondai, 20)
     End Sub
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         mon4()
@@ -790,7 +783,6 @@ Public Class Form11
         Loop While mnum = nnum
         Dim knum As Integer
         Dim jnum As Integer
-        Dim mo As Integer
 
         knum = Anum * mnum + Bnum * nnum
         jnum = Bnum * mnum + Anum * nnum
@@ -802,8 +794,7 @@ Public Class Form11
         mondai = "　" + Anum.ToString + "円のみかんと" + Bnum.ToString + "円りんごをそれぞれ何個か買って" + knum.ToString + "円払った。またみかんとりんごを買う個数を逆にすると" + jnum.ToString + "円になったという。最初に買ったみかんの個数をx個，りんごをy個とし連立方程式をつくり，それぞれの個数を求めなさい。"
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g.DrawString("４.", fnt, Brushes.Black, 0, 0)
-        mo = 20
-        nakabun2(20, 0, mondai, mo)
+        nakabun2(20, 0, mondai, 20)
     End Sub
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         mon5()

@@ -1018,24 +1018,24 @@ End Sub
         Dim ss1 As String
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
-        ' Speed is 10 to 109 m/s and length 40 to 100 m in steps of 20. The bridge and tunnel
+        ' Speed is 10 to 109 m/s and length 40 to 100 m in steps of 20. The two bridge
         ' lengths are built backwards from them. For 20 m/s and 60 m: 25 s gives a 440 m bridge,
-        ' since 440 + 60 = 25 × 20, and 30 s gives a 660 m tunnel, since 660 - 60 = 30 × 20.
+        ' since 440 + 60 = 25 × 20, and 30 s gives a 660 m second bridge, since 660 - 60 = 30 × 20.
         Dim speed As Integer = rnd.Next(10, 110)
-        Dim tyoushuu As Integer = rnd.Next(2, 6) * 20
-        Dim first As Integer = rnd.Next(20, 30)
-        Dim second As Integer = speed * first - tyoushuu
-        Dim third As Integer
+        Dim length As Integer = rnd.Next(2, 6) * 20
+        Dim time1 As Integer = rnd.Next(20, 30)
+        Dim bridge1 As Integer = speed * time1 - length
+        Dim time2 As Integer
         Do
-            third = rnd.Next(25, 40)
-        Loop Until first <> third
-        Dim four As Integer = speed * third + tyoushuu
+            time2 = rnd.Next(25, 40)
+        Loop Until time1 <> time2
+        Dim bridge2 As Integer = speed * time2 + length
         monkota(7) = speed
-        monkota(8) = tyoushuu
-        monkotas(10) = second.ToString & "+y=" & first.ToString & "x"
-        monkotas(11) = four.ToString & "-y=" & third.ToString & "x"
-        ss1 = "　電車が，" & second.ToString & "ｍの第１鉄橋を渡り始めてから渡り終わるまで" & first.ToString & "秒かかった。また，この電車が，" & _
-               four.ToString & "ｍの第２鉄橋に入り終わってから出始めるまでに" & third.ToString & "秒かかった。速さを毎秒xm，電車の長さをymと" & _
+        monkota(8) = length
+        monkotas(10) = bridge1.ToString & "+y=" & time1.ToString & "x"
+        monkotas(11) = bridge2.ToString & "-y=" & time2.ToString & "x"
+        ss1 = "　電車が，" & bridge1.ToString & "ｍの第１鉄橋を渡り始めてから渡り終わるまで" & time1.ToString & "秒かかった。また，この電車が，" & _
+               bridge2.ToString & "ｍの第２鉄橋に入り終わってから出始めるまでに" & time2.ToString & "秒かかった。速さを毎秒xm，電車の長さをymと" & _
                "して連立方程式をつくり，電車の速さと長さを求めなさい。"
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g.DrawString("３.", fnt, Brushes.Black, 0, 0)
