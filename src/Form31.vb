@@ -798,70 +798,70 @@ aa:
         PictureBox3.Image = img3
 
         Dim tenda, tendb, tendc, monpr1, monpr2 As String
-        Dim a, tmp2a, b, tmp2b As Integer
-        Dim c3 As Integer
-        Dim b2 As Integer
+        Dim a, ansx, b, ansy As Integer
+        Dim c1 As Integer
+        Dim c2 As Integer
 
         ' x lies in -8..9 and y differs from it, and neither is 0, which would leave the system in a
         ' and b unsolvable; a and b lie in -9..10, are nonzero, and differ from each other.
         Do
-            tmp2a = 9 - rnd.Next(0, 18)
-        Loop While tmp2a = 0
+            ansx = 9 - rnd.Next(0, 18)
+        Loop While ansx = 0
         Do
-            tmp2b = 9 - rnd.Next(0, 18)
-        Loop While tmp2a = tmp2b Or tmp2b = 0
+            ansy = 9 - rnd.Next(0, 18)
+        Loop While ansx = ansy Or ansy = 0
         Do
             a = 10 - rnd.Next(0, 20)
             b = 10 - rnd.Next(0, 20)
         Loop Until a <> b And a <> 0 And b <> 0
 
-        ' These are the right-hand sides both equations need for x = tmp2a and y = tmp2b, so the
-        ' chosen a and b solve the printed system. With a 2, b 3, x 1 and y -2: c3 = -4 and b2 =
+        ' These are the right-hand sides both equations need for x = ansx and y = ansy, so the
+        ' chosen a and b solve the printed system. With a 2, b 3, x 1 and y -2: c1 = -4 and c2 =
         ' 2*2*1 - 3*3*(-2) = 22.
-        c3 = a * tmp2a + b * tmp2b
-        b2 = 2 * a * tmp2a - 3 * b * tmp2b
+        c1 = a * ansx + b * ansy
+        c2 = 2 * a * ansx - 3 * b * ansy
         monkota(1) = a
         monkota(2) = b
 
         Dim string11, string21, string23 As String
         ' A coefficient of 1 is written as nothing and -1 as "-", as usual in equations; the
         ' second term also carries its own sign.
-        If tmp2a = 1 Then
+        If ansx = 1 Then
             string11 = ""
         Else
-            If tmp2a = -1 Then
+            If ansx = -1 Then
                 string11 = "-"
             Else
-                string11 = tmp2a.ToString
+                string11 = ansx.ToString
             End If
         End If
-        If tmp2b = 1 Then
+        If ansy = 1 Then
             string21 = "+"
         Else
-            If tmp2b = -1 Then
+            If ansy = -1 Then
                 string21 = "-"
             Else
-                If tmp2b > 0 Then
-                    string21 = "+" + tmp2b.ToString
+                If ansy > 0 Then
+                    string21 = "+" + ansy.ToString
                 Else
-                    string21 = tmp2b.ToString
+                    string21 = ansy.ToString
                 End If
             End If
         End If
-        If -3 * tmp2b > 0 Then
-            string23 = "+" + (-3 * tmp2b).ToString
+        If -3 * ansy > 0 Then
+            string23 = "+" + (-3 * ansy).ToString
         Else
-            string23 = (-3 * tmp2b).ToString
+            string23 = (-3 * ansy).ToString
         End If
         ' The system in a and b: x times a plus y times b, and 2x times a minus 3y times b.
-        monkotas(1) = string11 & "a" & string21 & "b=" & c3.ToString
-        monkotas(2) = (2 * tmp2a).ToString & "a" & string23 & "b=" & b2.ToString
+        monkotas(1) = string11 & "a" & string21 & "b=" & c1.ToString
+        monkotas(2) = (2 * ansx).ToString & "a" & string23 & "b=" & c2.ToString
 
         tenda = "　連立方程式"
-        tendb = "ax+by=" & c3.ToString
-        tendc = "2ax-3by=" & b2.ToString
-        monpr1 = "の解がx=" & tmp2a.ToString & ","
-        monpr2 = "y=" & tmp2b.ToString & "であった。このときのaとbに成り立つ連立方程式をつくり，aとbの値を求めなさい。"
+        tendb = "ax+by=" & c1.ToString
+        tendc = "2ax-3by=" & c2.ToString
+        monpr1 = "の解がx=" & ansx.ToString & ","
+        monpr2 = "y=" & ansy.ToString & "であった。このときのaとbに成り立つ連立方程式をつくり，aとbの値を求めなさい。"
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g.DrawString("１.", fnt, Brushes.Black, 0, 0)
         nakabun2(20, 20, tenda, 25)
@@ -888,7 +888,7 @@ aa:
 
         Dim tenda As String
         Dim a1, b1, c, a0, b0 As Integer
-        Dim a2, b2, c2 As Integer
+        Dim c2 As Integer
 
 
 
@@ -903,37 +903,29 @@ aa:
                 ' The division gives a Double that is exact here. Case 0 with a0 4 gives (300 -
                 ' 120)/20 = 9 twenty-yen stamps, 13 stamps in all.
                 b0 = (c - a1 * a0) / b1
-                a2 = a0
-                b2 = b0
             Case 1
                 a1 = 30
                 b1 = 20
                 c = 350
                 a0 = rnd.Next(1, 5) * 2 + 1
                 b0 = (c - a1 * a0) / b1
-                a2 = a0
-                b2 = b0
             Case 2
                 a1 = 50
                 b1 = 20
                 c = 510
                 a0 = rnd.Next(2, 5) * 2 + 1
                 b0 = (c - a1 * a0) / b1
-                a2 = a0
-                b2 = b0
             Case 3
                 a1 = 50
                 b1 = 20
                 c = 710
                 a0 = rnd.Next(2, 7) * 2 + 1
                 b0 = (c - a1 * a0) / b1
-                a2 = a0
-                b2 = b0
         End Select
         c2 = a1 * a0 + b1 * b0
         monkota(3) = a1
-        monkota(4) = a2
-        monkota(5) = b2
+        monkota(4) = a0
+        monkota(5) = b0
         monkotas(3) = "x+y=" & (a0 + b0).ToString
         ' The second stamp is always 20 yen, so its coefficient is written literally; c2 always
         ' equals c.
