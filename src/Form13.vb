@@ -1,6 +1,3 @@
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Printing
-Imports System.Runtime.InteropServices
 Public Class Form13
     Dim memoryImage As Bitmap
     Dim img As New Bitmap(800, 800)

@@ -1,5 +1,3 @@
-Imports System.Console
-Imports System.Text
 
 Public Class Form31
     ''' <summary>

@@ -1,5 +1,3 @@
-Imports System.Drawing.Printing
-Imports System.Runtime.InteropServices
 Public Class Form33
 
     <DllImport("gdi32.dll")>

@@ -1,5 +1,3 @@
-Imports System.Drawing.Imaging
-Imports System.Text
 
 Public Class Form41
     ''' <summary>

@@ -1,6 +1,3 @@
-Imports System.Runtime.InteropServices
-Imports System.Drawing.Imaging
-Imports System.Drawing.Printing
 
 Public Class Form63
     ''' <summary>
