@@ -24,22 +24,13 @@ Public Class Form11
     ''' The constants 27.25 and 14.3 in the layout code are measured for fnt. Changing its face or
     ''' size moves every italic x and y.
     ''' </summary>
-    Dim fnts As New Font("ＭＳ Ｐ明朝", 16)  '分数の分子分母用
     Dim fnt As New Font("ＭＳ 明朝", 20)  '分数の分子分母用
     Dim fntc As New Font("Times New Roman", 26)
     Dim fntcc As New Font("Times New Roman", 23, FontStyle.Italic)
-    Dim fnt1 As New Font("ＭＳ Ｐゴシック", 20)     '$1000
-    Dim fntt As New Font("ＭＳ Ｐゴシック", 12)     '$1000
-    Dim fnte As New Font("Times New Roman", 32, FontStyle.Italic)
 
     Private pen1b As New Pen(Color.Black, 1)
     Private pen2b As New Pen(Color.Black, 2)
-    Private pen3b As New Pen(Color.Black, 3)
-    Dim pen4b As New Pen(Color.Black, 4)
 
-    Private hpen As New Pen(Color.Black, 1)
-    Private npen As New Pen(Color.Black, 1)
-    Dim pen1r As New Pen(Color.Red, 1)
 
     Dim rnd As New Random
     ''' <summary>

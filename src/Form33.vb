@@ -29,7 +29,6 @@ Public Class Form33
     ''' </summary>
     Dim fntcc As New Font("Times New Roman", 23, FontStyle.Italic)
     Dim fnt As New Font("ＭＳ 明朝", 20)
-    Dim fntt As New Font("ＭＳ Ｐゴシック", 12)
     Dim pen2b As New Pen(Color.Black, 2)
 
     ''' <summary>

@@ -16,20 +16,11 @@ Public Class Form41
     Dim img3 As New Bitmap(350, 370)
     Dim g3 As Graphics = Graphics.FromImage(img3)
 
-    Dim fnts As New Font("ＭＳ Ｐ明朝", 16)
     Dim fnt As New Font("ＭＳ 明朝", 20)
     Dim fntc As New Font("Times New Roman", 26)
     Dim fntcc As New Font("Times New Roman", 23, FontStyle.Italic)
-    Dim fnt1 As New Font("ＭＳ Ｐゴシック", 20)
-    Dim fntt As New Font("ＭＳ Ｐゴシック", 12)
-    Dim fnte As New Font("Times New Roman", 32, FontStyle.Italic)
     Dim pen1b As New Pen(Color.Black, 1)
     Dim pen2b As New Pen(Color.Black, 2)
-    Dim pen3b As New Pen(Color.Black, 3)
-    Dim pen4b As New Pen(Color.Black, 4)
-    Dim hpen As New Pen(Color.Black, 1)
-    Dim npen As New Pen(Color.Black, 1)
-    Dim pen1r As New Pen(Color.Red, 1)
 
     Private rnd As New Random
 

@@ -19,23 +19,15 @@ Public Class Form51
     ''' </summary>
     Dim img3 As New Bitmap(350, 370)
     Dim g3 As Graphics = Graphics.FromImage(img3)
-    Dim fnts As Font = New Font("ＭＳ Ｐ明朝", 16)
     ''' <summary>
     ''' The width constants 27.25 and 14.3 used below assume this font and size.
     ''' </summary>
     Dim fnt As Font = New Font("ＭＳ 明朝", 20)
     Dim fntc As Font = New Font("Times New Roman", 26)
     Dim fntcc As Font = New Font("Times New Roman", 23, FontStyle.Italic)
-    Dim fnt1 As Font = New Font("ＭＳ Ｐゴシック", 20)
     Dim fntt As Font = New Font("ＭＳ Ｐゴシック", 12)
-    Dim fnte As Font = New Font("Times New Roman", 32, FontStyle.Italic)
     Dim pen1b As Pen = New Pen(Color.Black, 1)
     Dim pen2b As Pen = New Pen(Color.Black, 2)
-    Dim pen3b As Pen = New Pen(Color.Black, 3)
-    Dim pen4b As Pen = New Pen(Color.Black, 4)
-    Dim hpen As Pen = New Pen(Color.Black, 1)
-    Dim npen As Pen = New Pen(Color.Black, 1)
-    Dim pen1r As Pen = New Pen(Color.Red, 1)
     Private rnd As New Random()
     ''' <summary>
     ''' monkota and monkotas hold the answers for Button7. Problem 1 uses monkota 1-4 and monkotas

@@ -21,7 +21,6 @@ Public Class Form63
     Dim fntc As Font = New Font("Times New Roman", 26)
     Dim fntcc As Font = New Font("Times New Roman", 23, FontStyle.Italic)
     Dim fnt As Font = New Font("ＭＳ 明朝", 20)
-    Dim fntt As Font = New Font("ＭＳ Ｐゴシック", 12)
     Dim pen2b As Pen = New Pen(Color.Black, 2)
     Dim monkota(25) As Integer, monkotas(25) As String
     ''' <summary>

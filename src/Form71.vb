@@ -7,15 +7,10 @@ Public Class Form71
     Dim g As Graphics = Graphics.FromImage(mgaa)
     Dim mgbb As Bitmap = New Bitmap(700, 160)
     Dim gb As Graphics = Graphics.FromImage(mgbb)
-    Dim img13 As Bitmap = New Bitmap(214, 120)
-    Dim g13 As Graphics = Graphics.FromImage(img13)
-    Dim fnbig As New Font("ＭＳ Ｐゴシック", 40)
     Dim fntmoji As New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
     Dim pen As Pen = New Pen(Color.Black, 4)
     Dim fnt As New Font("ＭＳ Ｐゴシック", 40)
     Dim fnt2 As New Font("ＭＳ Ｐゴシック", 30)
-    Dim rnd As New Random
-    Dim fatai As Integer
     Dim bunpen As New Pen(Color.Black, 4)
     Dim mypen1 As New Pen(Color.Black, 1)
     Dim mypen2 As New Pen(Color.Black, 3)

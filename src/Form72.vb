@@ -21,16 +21,11 @@ Public Class Form72
     ''' </summary>
     Private mgbb As New Bitmap(700, 160)
     Private gb As Graphics = Graphics.FromImage(mgbb)
-    Private img13 As New Bitmap(214, 120)
-    Private g13 As Graphics = Graphics.FromImage(img13)
-    Private fnbig As New Font("ＭＳ Ｐゴシック", 40)
-    Private fntmoji As New Font("Times New Roman", 40 + 0, FontStyle.Bold Or FontStyle.Italic)
+    Private fntmoji As New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
     Private pen As New Pen(Color.Black, 4)
     Private fnt As New Font("ＭＳ Ｐゴシック", 40)
     Private fnt2 As New Font("ＭＳ Ｐゴシック", 30)
 
-    Private rnd As New Random
-    Private fatai As Integer
     Private bunpen As New Pen(Color.Black, 4)
     Private mypen1 As New Pen(Color.Black, 1)
     Private mypen2 As New Pen(Color.Black, 3)
