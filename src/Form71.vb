@@ -20,15 +20,15 @@ Public Class Form71
     Dim g3 As Graphics = Graphics.FromImage(zahyou)
     Dim slope1 As Single
 
-    Dim interceput1 As Single
+    Dim intercept1 As Single
 
 
     Dim slope2 As Single
-    Dim interceput2 As Single
+    Dim intercept2 As Single
 
 
     Dim slope3 As Single
-    Dim interceput3 As Single
+    Dim intercept3 As Single
     ''' <summary>
     ''' Form51's a, b and d fields must already hold the three equations when this form loads.
     ''' </summary>
@@ -131,7 +131,7 @@ Public Class Form71
 
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        graphwrite(slope1, interceput1)
+        graphwrite(slope1, intercept1)
 
         PictureBox3.Image = zahyou
     End Sub
@@ -364,18 +364,18 @@ Public Class Form71
         ' Both parts were divided by the same factor, so this is still -a/b.
         slope1 = bunbo1 / bunsi1
 
-        interceput1 = bun1
+        intercept1 = bun1
 
 
         slope2 = bunbo2 / bunsi2
 
 
-        interceput2 = bun2
+        intercept2 = bun2
 
         slope3 = bunbo3 / bunsi3
 
 
-        interceput3 = bun3
+        intercept3 = bun3
 
         PictureBox3.Image = zahyou
     End Sub
@@ -433,14 +433,14 @@ Public Class Form71
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
-        graphwrite3(slope3, interceput3)
+        graphwrite3(slope3, intercept3)
 
         PictureBox3.Image = zahyou
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
-        graphwrite2(slope2, interceput2)
+        graphwrite2(slope2, intercept2)
         PictureBox3.Image = zahyou
     End Sub
 

@@ -40,7 +40,7 @@ Public Class Form72
     ''' <summary>
     ''' Set by henkei on Load and read by the graph buttons.
     ''' </summary>
-    Private slope1, interceput1, slope2, interceput2, slope3, interceput3 As Single
+    Private slope1, intercept1, slope2, intercept2, slope3, intercept3 As Single
     '----------------------------------------------------------------
     Public Function bun(ByVal xx As Integer, ByVal yy As Integer, ByVal buna As Integer, ByVal bunb As Integer, ByVal fu As Integer, ByVal moji As String) As Integer
         ' Draws buna/bunb followed by moji and returns the x just past it. fu picks the sign: 0
@@ -120,7 +120,7 @@ Public Class Form72
     End Function
     '----------------------------------------------------------------
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        graphwrite(slope1, interceput1)
+        graphwrite(slope1, intercept1)
         PictureBox3.Image = zahyou
     End Sub
     '----------------------------------------------------------------
@@ -253,11 +253,11 @@ Public Class Form72
         memori()
 
         slope1 = a1 / b1
-        interceput1 = si11
+        intercept1 = si11
         slope2 = a2 / b2
-        interceput2 = si22
+        intercept2 = si22
         slope3 = a3 / b3
-        interceput3 = si33
+        intercept3 = si33
         PictureBox3.Image = zahyou
 
     End Sub
@@ -303,12 +303,12 @@ Public Class Form72
     End Sub
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         ' Lines build up on zahyou until the grid is reset.
-        graphwrite3(slope3, interceput3)
+        graphwrite3(slope3, intercept3)
         PictureBox3.Image = zahyou
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        graphwrite2(slope2, interceput2)
+        graphwrite2(slope2, intercept2)
         PictureBox3.Image = zahyou
     End Sub
 
