@@ -369,7 +369,6 @@ Public Class Form11
         Dim s(15) As String
         Dim r2len(15) As Integer
         Dim r1len(15) As Integer
-        Dim suu As Integer = 21
         Dim maru As String
         For j = 1 To 13
             If st1.Length > 0 Then

@@ -190,11 +190,11 @@ Public Class Form33
                     ' variable and 2 * ny - kal the number of half-width ones. This estimates the
                     ' prefix width at 27.25 px per full-width and 14.3 px per half-width
                     ' character. For "2" the width is 14.3, stored as 14.
-                    kap = (37.25 - 10) * (kal - ny) + (10 + 4.3) * (2 * ny - kal)
+                    kap = 27.25 * (kal - ny) + 14.3 * (2 * ny - kal)
                     ' This is the same estimate plus one more full-width step, less 8, and gives
                     ' where the text after the variable starts. For "2": 27.25 + 14.3 - 8 = 33.55,
                     ' stored as 34.
-                    kapy = (37.25 - 10) * (kal - ny + 1) + (10 + 4.3) * (2 * ny - kal) - 8
+                    kapy = 27.25 * (kal - ny + 1) + 14.3 * (2 * ny - kal) - 8
                     g3.DrawString(ue1, fnt, Brushes.Black, xx, yy)
                     g3.DrawString(ue2, fntcc, Brushes.Black, xx + kap + 1, yy - 6 - vp)
                     'x/yが途中まで描画
@@ -265,8 +265,7 @@ Public Class Form33
         Dim bumb(15) As String
         Dim ub As Integer
         Dim ue1 As String, ue2 As String, ue3 As String, ue4 As String, ue5 As String, ue6 As String
-        Dim su1 As Integer, su2 As Integer, su3 As Integer
-        Dim su1p As Integer, su2p As Integer, su3p As Integer
+        Dim su1p As Integer
         Dim ny1 As Integer, ny2 As Integer, ny3 As Integer, nw2 As Integer
         Dim ka1(15) As Integer, ka2(15) As Integer, hn1 As Integer, ou1 As String
         Dim yazu As Integer
@@ -309,11 +308,10 @@ Public Class Form33
 
                         ' This uses the same width estimate as bunsu3, 27.25 px per full-width and
                         ' 14.3 px per half-width character before the variable.
-                        hn1 = (37.25 - 10) * (ka1(ub) - nom) + (10 + 4.3) * (2 * nom - ka1(ub))
+                        hn1 = 27.25 * (ka1(ub) - nom) + 14.3 * (2 * nom - ka1(ub))
 
-                        ny1 = (37.25 - 10) * (ka1(ub) - nom + 1) + (10 + 4.3) * (2 * nom - ka1(ub)) - 8
+                        ny1 = 27.25 * (ka1(ub) - nom + 1) + 14.3 * (2 * nom - ka1(ub)) - 8
 
-                        su1 = ue1.Length
                         g3.DrawString(ue1, fnt, Brushes.Black, xx + 0, yy + yazu * (ub - 1))
                         g3.DrawString(ou1, fntcc, Brushes.Black, xx + hn1 + 1, yy + yazu * (ub - 1) - 6)
                         'x/yが途中まで描画
@@ -350,13 +348,11 @@ Public Class Form33
                                 g3.DrawString(ue2, fnt, Brushes.Black, xx + ny1 - 2, yy + yazu * (ub - 1))
                             Else
                                 ue3 = ue2.Substring(0, ny2)
-                                su2p = ue3.Length
-                                su2 = ue3.Length
                                 ka2(ub) = LenB(ue3)
 
 
-                                hn1 = (37.25 - 10) * (ka2(ub) - ny2) + (10 + 4.3) * (2 * ny2 - ka2(ub))
-                                nw2 = (37.25 - 10) * (ka2(ub) - ny2 + 1) + (10 + 4.3) * (2 * ny2 - ka2(ub)) - 8
+                                hn1 = 27.25 * (ka2(ub) - ny2) + 14.3 * (2 * ny2 - ka2(ub))
+                                nw2 = 27.25 * (ka2(ub) - ny2 + 1) + 14.3 * (2 * ny2 - ka2(ub)) - 8
 
 
                                 ' Each later segment starts at the running offset: ny1, then ny1 +
@@ -395,12 +391,10 @@ Public Class Form33
 
                                     If nx >= 0 Then
                                         ue5 = ue4.Substring(0, nx)
-                                        su3p = ue5.Length
-                                        su3 = ue5.Length
                                         ka1(ub) = LenB(ue5)
-                                        ny3 = (37.25 - 10) * (ka1(ub) - nx) + (10 + 4.3) * (2 * nx - ka1(ub))
+                                        ny3 = 27.25 * (ka1(ub) - nx) + 14.3 * (2 * nx - ka1(ub))
 
-                                        hn1 = (37.25 - 10) * (ka1(ub) - nx + 1) + (10 + 4.3) * (2 * nx - ka1(ub)) - 8
+                                        hn1 = 27.25 * (ka1(ub) - nx + 1) + 14.3 * (2 * nx - ka1(ub)) - 8
                                         g3.DrawString(ue5, fnt, Brushes.Black, xx + ny1 + nw2, yy + yazu * (ub - 1))
 
                                         g3.DrawString(ou1, fntcc, Brushes.Black, xx + ny1 + nw2 + ny3 + 1, yy + yazu * (ub - 1) - 6)
@@ -434,8 +428,7 @@ Public Class Form33
         Dim ub As Integer
         Dim ue1 As String, ue2 As String, ue3 As String, ue4 As String
 
-        Dim su1 As Integer, su2 As Integer
-        Dim su1p As Integer, su2p As Integer
+        Dim su1p As Integer
         Dim ny1 As Integer, ny2 As Integer, nw2 As Integer
 
         Dim ka1(15) As Integer, ka2(15) As Integer, hn1 As Integer, ou1 As String
@@ -511,11 +504,10 @@ Public Class Form33
                         ue1 = bumb(ub).Substring(0, ny)
                         ka1(ub) = LenB(ue1)
 
-                        hn1 = (37.25 - 10) * (ka1(ub) - ny) + (10 + 4.3) * (2 * ny - ka1(ub))
+                        hn1 = 27.25 * (ka1(ub) - ny) + 14.3 * (2 * ny - ka1(ub))
 
-                        ny1 = (37.25 - 10) * (ka1(ub) - ny + 1) + (10 + 4.3) * (2 * ny - ka1(ub)) - 8
+                        ny1 = 27.25 * (ka1(ub) - ny + 1) + 14.3 * (2 * ny - ka1(ub)) - 8
 
-                        su1 = ue1.Length
                         g3.DrawString(ue1, fnt, Brushes.Black, xx + 0, yy + yazu * (ub - 1))
                         g3.DrawString(ou1, fntcc, Brushes.Black, xx + hn1 + 1, yy + yazu * (ub - 1) - 6)
                         'x/yが途中まで描画
@@ -549,12 +541,10 @@ Public Class Form33
                                 g3.DrawString(ue2, fnt, Brushes.Black, xx + ny1 - 2, yy + yazu * (ub - 1))
                             Else
                                 ue3 = ue2.Substring(0, ny2)
-                                su2p = ue3.Length
-                                su2 = ue3.Length
                                 ka2(ub) = LenB(ue3)
 
-                                hn1 = (37.25 - 10) * (ka2(ub) - ny2) + (10 + 4.3) * (2 * ny2 - ka2(ub))
-                                nw2 = (37.25 - 10) * (ka2(ub) - ny2 + 1) + (10 + 4.3) * (2 * ny2 - ka2(ub)) - 8
+                                hn1 = 27.25 * (ka2(ub) - ny2) + 14.3 * (2 * ny2 - ka2(ub))
+                                nw2 = 27.25 * (ka2(ub) - ny2 + 1) + 14.3 * (2 * ny2 - ka2(ub)) - 8
 
                                 g3.DrawString(ue3, fnt, Brushes.Black, xx + ny1, yy + yazu * (ub - 1))
                                 g3.DrawString(ou1, fntcc, Brushes.Black, xx + ny1 + hn1 + 1, yy + yazu * (ub - 1) - 6)

@@ -437,7 +437,7 @@ Public Class Form41
         PictureBox3.Image = img3
     End Sub
     ''' <summary>
-    ''' Same wrapping as siki, but on the answer image with a fixed 21-character line (28 - 7), and
+    ''' Same wrapping as siki, but on the answer image with a fixed 21-character line, and
     ''' it shows the result in PictureBox3.
     ''' </summary>
     Public Sub sikibun3(ByVal xx As Integer, ByVal yy As Integer, ByVal st1 As String)
@@ -448,24 +448,24 @@ Public Class Form41
         Dim gg As Integer = 40
         For i = 1 To 13
             If st1.Length > 0 Then
-                If st1.Length > (28 - 7) Then
-                    stx(i) = st1.Substring(0, 28 - 7)
+                If st1.Length > 21 Then
+                    stx(i) = st1.Substring(0, 21)
                     leng(i) = LenB(stx(i))
                     m = 0
                     ' Same widening rule as nakabun2 with suu 21. A slice of 21 full-width
                     ' characters (42 bytes) is not widened.
-                    If leng(i) <= ((28 - 7) * 2 - 2) Then
-                        m = (28 - 7) * 2 - leng(i)
+                    If leng(i) <= (21 * 2 - 2) Then
+                        m = 21 * 2 - leng(i)
                         m = (m - 0.1) / 2
-                        If 28 - 7 + m > st1.Length Then m = st1.Length - (28 - 7)
-                        stx(i) = st1.Substring(0, 28 - 7 + m)
+                        If 21 + m > st1.Length Then m = st1.Length - 21
+                        stx(i) = st1.Substring(0, 21 + m)
                     End If
-                    stb = st1.Remove(0, 28 - 7 + m)
+                    stb = st1.Remove(0, 21 + m)
                     If sLeft(stb, 1) = "," Or sLeft(stb, 1) = "，" Or sLeft(stb, 1) = "。" Or sLeft(stb, 1) = "｡" Then
-                        stx(i) = st1.Substring(0, 28 - 7 + m + 1)
-                        st1 = st1.Remove(0, 28 - 7 + m + 1)
+                        stx(i) = st1.Substring(0, 21 + m + 1)
+                        st1 = st1.Remove(0, 21 + m + 1)
                     Else
-                        st1 = st1.Remove(0, 28 - 7 + m)
+                        st1 = st1.Remove(0, 21 + m)
                     End If
 
 
@@ -564,22 +564,22 @@ Public Class Form41
         Dim gg As Integer = 40
         For i = 1 To 13
             If st1.Length > 0 Then
-                If st1.Length > (28 - 7) Then
-                    stx(i) = st1.Substring(0, 28 - 7)
+                If st1.Length > 21 Then
+                    stx(i) = st1.Substring(0, 21)
                     leng(i) = LenB(stx(i))
                     m = 0
-                    If leng(i) <= ((28 - 7) * 2 - 2) Then
-                        m = (28 - 7) * 2 - leng(i)
+                    If leng(i) <= (21 * 2 - 2) Then
+                        m = 21 * 2 - leng(i)
                         m = (m - 0.1) / 2
-                        If 28 - 7 + m > st1.Length Then m = st1.Length - (28 - 7)
-                        stx(i) = st1.Substring(0, 28 - 7 + m)
+                        If 21 + m > st1.Length Then m = st1.Length - 21
+                        stx(i) = st1.Substring(0, 21 + m)
                     End If
-                    stb = st1.Remove(0, 28 - 7 + m)
+                    stb = st1.Remove(0, 21 + m)
                     If sLeft(stb, 1) = "," Or sLeft(stb, 1) = "，" Or sLeft(stb, 1) = "。" Or sLeft(stb, 1) = "｡" Then
-                        stx(i) = st1.Substring(0, 28 - 7 + m + 1)
-                        st1 = st1.Remove(0, 28 - 7 + m + 1)
+                        stx(i) = st1.Substring(0, 21 + m + 1)
+                        st1 = st1.Remove(0, 21 + m + 1)
                     Else
-                        st1 = st1.Remove(0, 28 - 7 + m)
+                        st1 = st1.Remove(0, 21 + m)
                     End If
 
 
@@ -1145,14 +1145,13 @@ Public Class Form41
     Sub mon6()
         monnum = 6
 
-        Dim bunsyou, hzyosei1, h10, zyo10 As String
+        Dim bunsyou, hzyosei1, zyo10 As String
         Dim hdan, zyodan, ahdan, azdan As Integer
 
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
 
         hzyosei1 = ""
-        h10 = ""
         zyo10 = ""
         Dim hritu, zyoritu As String
         hritu = ""

@@ -281,7 +281,6 @@ Public Class Form51
                         Else
                             st1sita = st(ddi).Remove(0, ind2 + 1)
                             Dim ind3k As Integer = -1
-                            Dim ind4k As Integer = -1
                             idx = st1sita.IndexOf("x")
                             idy = st1sita.IndexOf("y")
                             If idx >= 0 And idy >= 0 Then
@@ -612,7 +611,6 @@ End Sub
                             st1sita = st(ddi).Remove(0, ind2 + 1)
 
                             Dim ind3k As Integer = -1
-                            Dim ind4k As Integer = -1
                             idx = st1sita.IndexOf("x")
                             idy = st1sita.IndexOf("y")
                             If idx >= 0 And idy >= 0 Then
@@ -751,7 +749,6 @@ End Sub
                             st1sita = st(ddi).Remove(0, ind2 + 1)
 
                             Dim ind3k As Integer = -1
-                            Dim ind4k As Integer = -1
                             idx = st1sita.IndexOf("x")
                             idy = st1sita.IndexOf("y")
                             If idx >= 0 And idy >= 0 Then

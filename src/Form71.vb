@@ -155,10 +155,6 @@ Public Class Form71
         Dim bun2 As Single
         Dim bun3 As Single
 
-        Dim july As String
-        Dim julm As String
-        Dim julo As String
-
         Dim bunsi10 As Integer
         Dim bunsi20 As Integer
 
@@ -230,18 +226,6 @@ Public Class Form71
         ' bun returns an x within its own scratch image, so the intercept term starts 120 px past
         ' that returned value.
         bunbonext = bun(70 + bunsix + bunbox, 0, bunbo1, bunsi1, 1, "x")
-        If bun1 > 0 Then
-
-            july = "+" + bun1.ToString
-
-        Else
-            july = bun1.ToString
-        End If
-
-
-        If bun1 = 0 Then
-            july = ""
-        End If
         If bunsi10 <> 0 Then
 
 
@@ -290,17 +274,6 @@ Public Class Form71
         ggb.DrawString("=", fnt, Brushes.Black, 35 + bunsiy + bunboy, 22)
 
         bunbonext = bun(70 + bunsiy + bunboy, 0, bunbo2, bunsi2, 1, "x")
-        If bun2 > 0 Then
-
-            julm = "+" + bun2.ToString
-
-        Else
-            julm = bun2.ToString
-        End If
-
-        If bun2 = 0 Then
-            julm = ""
-        End If
         If bunsi20 <> 0 Then
             bun(70 + bunbonext + bunsiy + bunboy, 0, bunsi20, bunsix, 3, "0")
 
@@ -344,16 +317,6 @@ Public Class Form71
         ggb.DrawString("=", fnt, Brushes.Black, 35 + bunsiy + bunboy, 22)
 
         bunbonext = bun(70 + bunsiy + bunboy, 0, bunbo3, bunsi3, 1, "x")
-        If bun3 > 0 Then
-
-            julo = "+" + bun3.ToString
-        Else
-            julo = bun3.ToString
-        End If
-
-        If bun3 = 0 Then
-            julo = ""
-        End If
         If bunsi30 <> 0 Then
             bun(70 + bunbonext + bunsiy + bunboy, 0, bunsi30, bunsix, 3, "0")
 

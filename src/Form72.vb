@@ -144,7 +144,6 @@ Public Class Form72
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 160)
         Dim si11, si22, si33 As Single
-        Dim s1, s2, s3 As String
 
         ' Intercepts are taken before any reduction. A b of 0 gives an infinite or NaN value.
         si11 = d1 / b1
@@ -181,8 +180,6 @@ Public Class Form72
         ggb.DrawString("y", fntmoji, Brushes.Black, xx + yy, 15)
         ggb.DrawString("=", fnt, Brushes.Black, 35 + xx + yy, 22)
         bunc = bun(70 + xx + yy, 0, a1, b1, 1, "x")
-        If si11 > 0 Then : s1 = "+" & si11.ToString : Else : s1 = si11.ToString : End If
-        If si11 = 0 Then : s1 = "" : End If
         ' A zero intercept is left out. This call must follow the slope term; see bun.
         If d1 <> 0 Then : bun(70 + bunc + xx + yy, 0, d1, bb1, 3, "0") : End If
         ' Placed at x 0, 190 and 380 so the three equations sit side by side.
@@ -213,8 +210,6 @@ Public Class Form72
         ggb.DrawString("y", fntmoji, Brushes.Black, xx + yy, 15)
         ggb.DrawString("=", fnt, Brushes.Black, 35 + xx + yy, 22)
         bunc = bun(70 + xx + yy, 0, a2, b2, 1, "x")
-        If si22 > 0 Then : s2 = "+" & si22.ToString : Else : s2 = si22.ToString : End If
-        If si22 = 0 Then : s2 = "" : End If
         If d2 <> 0 Then : bun(70 + bunc + xx + yy, 0, d2, bb2, 3, "0") : End If
 
         gg.DrawImage(bunvas, 190, 0, 300, 200)
@@ -244,8 +239,6 @@ Public Class Form72
         ggb.DrawString("y", fntmoji, Brushes.Black, xx + yy, 15)
         ggb.DrawString("=", fnt, Brushes.Black, 35 + xx + yy, 22)
         bunc = bun(70 + xx + yy, 0, a3, b3, 1, "x")
-        If si33 > 0 Then : s3 = "+" & si33.ToString : Else : s3 = si33.ToString : End If
-        If si33 = 0 Then : s3 = "" : End If
         If d3 <> 0 Then : bun(70 + bunc + xx + yy, 0, d3, bb3, 3, "0") : End If
         gg.DrawImage(bunvas, 380, 0, 300, 200)
 
