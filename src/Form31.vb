@@ -77,7 +77,7 @@ Public Class Form31
         If sita = "0" Then
             g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             bunsu = suuue * 14 - 9
-            GoTo aa
+            GoTo afterFraction
         End If
         If suuue >= suusita Then
             Dim aa, bb, cc, dd, nn, kount1 As Integer
@@ -162,7 +162,7 @@ Public Class Form31
             bunsu = suusita * 14
             g3.DrawLine(pen2b, xx + 0, yy + 27, xx + bunsu + 9, yy + 27)
         End If
-aa:
+afterFraction:
         If moji = "" Then
             haba2 = 0
         Else
@@ -344,13 +344,13 @@ aa:
             ' The loop stops once the text is used up or the last cut reached its end, so at most
             ' 13 lines, 40 px apart, are drawn.
             If st1 = "" Or st2 = "" Then
-                GoTo aa
+                GoTo afterLines
             End If
 
         Next
 
 
-aa:
+afterLines:
         ' Setting Image after drawing shows the updated bitmap. mon1 relies on this to show what
         ' siki drew, since siki never sets it.
         PictureBox1.Image = img
@@ -487,13 +487,13 @@ aa:
                 End If
             End If
             If st1 = "" Then
-                GoTo aa
+                GoTo afterLines
             End If
 
         Next
 
 
-aa:
+afterLines:
         PictureBox3.Image = img3
 
     End Sub
@@ -618,13 +618,13 @@ aa:
                 End If
             End If
             If st1 = "" Then
-                GoTo aa
+                GoTo afterLines
             End If
 
         Next
 
 
-aa:
+afterLines:
         PictureBox3.Image = img3
     End Sub
     ''' <summary>
@@ -746,13 +746,13 @@ aa:
                 End If
             End If
             If st1 = "" Then
-                GoTo aa
+                GoTo afterLines
             End If
 
         Next
 
 
-aa:
+afterLines:
     End Sub
     ''' <summary>
     ''' The brace is drawn into the 100 x 100 scratch bitmap and stretched to 100 x 200, twice its

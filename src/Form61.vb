@@ -81,7 +81,7 @@ Public Class Form61
         If sita = "0" Then
             g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             f = a * 14 - 9
-            GoTo ccc
+            GoTo afterFraction
         End If
 
         If a < b Then
@@ -98,7 +98,7 @@ Public Class Form61
             End If
             f = b * 14
             g3.DrawLine(pen2b, xx, yy + 27, xx + f + 9, yy + 27)
-            GoTo ccc
+            GoTo afterFraction
         End If
 
 
@@ -170,7 +170,7 @@ Public Class Form61
             g3.DrawLine(pen2b, xx, yy + 27, xx + f + 9, yy + 27)
 
         End If
-ccc:
+afterFraction:
 
         If moji = "" Then
             d = 0
