@@ -70,8 +70,8 @@ Public Class Form51
     ''' </summary>
     Public Function bunsu3(ByVal xx As Integer, ByVal yy As Integer, ByVal ue As String, ByVal sita As String, ByVal moji As String, ByVal ika As String) As Integer
         'ue(分子),sita(分母),moji(分数の後),ika(等号や以降)の連立式）
-        Dim st1Len As Integer = ue.Length
-        Dim st2Len As Integer = sita.Length
+        Dim ueLen As Integer = ue.Length
+        Dim sitaLen As Integer = sita.Length
         Dim add As Integer
         Dim add2 As Integer
         Dim add3 As Integer
@@ -80,8 +80,8 @@ Public Class Form51
         ' it returns xx + 28.
         If sita = "0" Then
             g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
-            add2 = st1Len * 14 - 9
-        ElseIf st1Len >= st2Len Then
+            add2 = ueLen * 14 - 9
+        ElseIf ueLen >= sitaLen Then
             Dim ue1 As String
             Dim ue2 As String
             Dim xind As Integer = -1
@@ -112,17 +112,16 @@ Public Class Form51
                 nn = 4
             End If
             If xind >= 0 Then
-                Dim ueLen As Integer = ue.Length
                 ue1 = ue.Substring(0, xind)
-                Dim LenIdx As Integer = LenB(ue1)
+                Dim ue1Byte As Integer = LenB(ue1)
                 ' These offsets estimate pixel widths in fnt: 27.25 px per full-width and 14.3 px
                 ' per half-width character. LenB minus the character count gives the full-width
                 ' count, and twice the count minus LenB gives the half-width count. The prefix "3"
                 ' gives 14.3, stored as 14, and "2人" gives 41.55, stored as 42. hosei2 adds one
                 ' more 27.25 slot for the variable itself, minus 8. If fnt changes, these
                 ' constants no longer match.
-                Dim hosei As Integer = 27.25 * (LenIdx - xind) + 14.3 * (2 * xind - LenIdx)
-                Dim hosei2 As Integer = 27.25 * (LenIdx - xind + 1) + 14.3 * (2 * xind - LenIdx) - 8
+                Dim hosei As Integer = 27.25 * (ue1Byte - xind) + 14.3 * (2 * xind - ue1Byte)
+                Dim hosei2 As Integer = 27.25 * (ue1Byte - xind + 1) + 14.3 * (2 * xind - ue1Byte) - 8
                 g3.DrawString(ue1, fnt, Brushes.Black, xx, yy)
                 g3.DrawString(addx, fntcc, Brushes.Black, xx + hosei + 1, yy - 6 - nn)
                 If ueLen <= xind + 1 Then
@@ -133,22 +132,22 @@ Public Class Form51
                 ' A shorter denominator is centred under the numerator, 7 px per character of
                 ' difference. Over "3x+2", "10" moves 14 px. The bar is 14 px per numerator
                 ' character plus 9.
-                add = 14 * (st1Len - st2Len) / 2
-                add2 = st1Len * 14
+                add = 14 * (ueLen - sitaLen) / 2
+                add2 = ueLen * 14
                 g3.DrawString(sita, fnt, Brushes.Black, xx + add, yy + 28)
                 g3.DrawLine(pen2b, xx, yy + 27, xx + add2 + 9, yy + 27)
             Else
                 g3.DrawString(ue, fnt, Brushes.Black, xx + 1, yy + 0)
-                add = 14 * (st1Len - st2Len) / 2
+                add = 14 * (ueLen - sitaLen) / 2
                 g3.DrawString(sita, fnt, Brushes.Black, xx + add, yy + 28)
-                add2 = st1Len * 14
+                add2 = ueLen * 14
                 g3.DrawLine(pen2b, xx, yy + 27, xx + add2 + 9, yy + 27)
             End If
         Else
             g3.DrawString(sita, fnt, Brushes.Black, xx + 1, yy + 28)
             ' The numerator is centred over a longer denominator. ue "x" over "1.05" moves 21 px,
             ' and the bar is 65 px long.
-            add = 14 * (st2Len - st1Len) / 2
+            add = 14 * (sitaLen - ueLen) / 2
             If ue = "x" Then
                 g3.DrawString("x", fntcc, Brushes.Black, xx + add, yy - 6)
             Else
@@ -159,7 +158,7 @@ Public Class Form51
                 End If
             End If
 
-            add2 = st2Len * 14
+            add2 = sitaLen * 14
             g3.DrawLine(pen2b, xx, yy + 27, xx + add2 + 9, yy + 27)
         End If
 
