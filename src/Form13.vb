@@ -150,7 +150,7 @@ Public Class Form13
     ''' wide.
     ''' </summary>
     Function bunsu3(xx As Integer, yy As Integer, ue As String, sita As String, moji As String, ika As String) As Integer
-        Dim ii, jj As Integer
+        Dim uelen, sitalen As Integer
         Dim ii2, it As Integer
         Dim mojihaba, ikahaba, kakkohaba As Integer
         Dim fy1 As Integer
@@ -159,16 +159,16 @@ Public Class Form13
         Dim ue0 As String
         Dim ue2, sita2 As String
 
-        ii = ue.Length
-        jj = sita.Length
+        uelen = ue.Length
+        sitalen = sita.Length
         ' A denominator of "0" means no fraction. Only ue is drawn, and mojihaba is reduced by 9
         ' so that the 9 added later cancels out.
         If (sita = "0") Then
             g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
 
-            mojihaba = ii * 14 - 9
+            mojihaba = uelen * 14 - 9
         Else
-            If (ii >= jj) Then
+            If (uelen >= sitalen) Then
                 '分子が大きいとき
 
                 uex = -1
@@ -231,10 +231,10 @@ Public Class Form13
                     End If
 
                     '分母
-                    it = 14 * (ii - jj) / 2  'xy文字の座標
-                    ' it now centres the denominator. For ii 3 and jj 1, the offset is
+                    it = 14 * (uelen - sitalen) / 2  'xy文字の座標
+                    ' it now centres the denominator. For uelen 3 and sitalen 1, the offset is
                     ' 14.
-                    mojihaba = ii * 14
+                    mojihaba = uelen * 14
                     g3.DrawString(sita, fnt, Brushes.Black, xx + it, yy + 28)
 
                     '分数の線引く
@@ -242,10 +242,10 @@ Public Class Form13
                 Else
                     'xy指数を含んでいない
                     g3.DrawString(ue, fnt, Brushes.Black, xx + 1, yy + 0)
-                    it = 14 * (ii - jj) / 2  'xy文字の座標
+                    it = 14 * (uelen - sitalen) / 2  'xy文字の座標
                     g3.DrawString(sita, fnt, Brushes.Black, xx + it, yy + 28)
 
-                    mojihaba = ii * 14
+                    mojihaba = uelen * 14
                     g3.DrawLine(pen2b, xx + 0, yy + 27, xx + mojihaba + 9, yy + 27)
 
                 End If
@@ -253,7 +253,7 @@ Public Class Form13
                 '分子より分母が大きいとき
 
                 g3.DrawString(sita, fnt, Brushes.Black, xx + 1, yy + 28)
-                it = 14 * (jj - ii) / 2  'xy文字の座標
+                it = 14 * (sitalen - uelen) / 2  'xy文字の座標
                 ' Only a numerator that is exactly "x" or "y" is italic here, so "2x" is drawn in
                 ' the regular font.
                 If (ue = "x") Then
@@ -265,7 +265,7 @@ Public Class Form13
                         g3.DrawString(ue, fnt, Brushes.Black, xx + it, yy + 0)
                     End If
                 End If
-                mojihaba = jj * 14
+                mojihaba = sitalen * 14
                 g3.DrawLine(pen2b, xx + 0, yy + 27, xx + mojihaba + 9, yy + 27)
             End If
         End If

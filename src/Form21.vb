@@ -63,16 +63,16 @@ Public Class Form21
     ''' 107 and the result is 121.
     ''' </summary>
     Public Function bunsu3(xx As Integer, yy As Integer, ue As String, sita As String, moji As String, ika As String) As Integer
-        Dim suu1 As Integer = ue.Length
-        Dim suu2 As Integer = sita.Length
+        Dim uelen As Integer = ue.Length
+        Dim sitalen As Integer = sita.Length
         Dim aa As Integer, bb As Integer, suu As Integer, ss As Integer, xendx As Integer
 
         ' A denominator of "0" means ue is drawn alone, with no bar.
         If sita = "0" Then
             g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
-            suu = suu1 * 14 - 9
+            suu = uelen * 14 - 9
         Else
-            If suu1 >= suu2 Then
+            If uelen >= sitalen Then
                 Dim xxv As String = ""
                 Dim nn As Integer = -1
                 Dim xxy As Integer = -1, yyy As Integer = -1
@@ -109,20 +109,20 @@ Public Class Form21
                     End If
 
                     ' Centres the shorter denominator, 7 px per character of difference.
-                    ss = 14 * (suu1 - suu2) / 2
-                    suu = suu1 * 14
+                    ss = 14 * (uelen - sitalen) / 2
+                    suu = uelen * 14
                     g3.DrawString(sita, fnt, Brushes.Black, xx + ss, yy + 28)
                     g3.DrawLine(pen2b, xx, yy + 27, xx + suu + 9, yy + 27)
                 Else
                     g3.DrawString(ue, fnt, Brushes.Black, xx + 1, yy + 0)
-                    ss = 14 * (suu1 - suu2) / 2
+                    ss = 14 * (uelen - sitalen) / 2
                     g3.DrawString(sita, fnt, Brushes.Black, xx + ss, yy + 28)
-                    suu = suu1 * 14
+                    suu = uelen * 14
                     g3.DrawLine(pen2b, xx, yy + 27, xx + suu + 9, yy + 27)
                 End If
             Else
                 g3.DrawString(sita, fnt, Brushes.Black, xx + 1, yy + 28)
-                ss = 14 * (suu2 - suu1) / 2
+                ss = 14 * (sitalen - uelen) / 2
                 ' A lone x or y numerator is italic, and y is lifted 4 px more than x.
                 If ue = "x" Then
                     g3.DrawString("x", fntcc, Brushes.Black, xx + ss, yy - 6)
@@ -131,7 +131,7 @@ Public Class Form21
                 Else
                     g3.DrawString(ue, fnt, Brushes.Black, xx + ss, yy + 0)
                 End If
-                suu = suu2 * 14
+                suu = sitalen * 14
                 g3.DrawLine(pen2b, xx, yy + 27, xx + suu + 9, yy + 27)
             End If
         End If

@@ -133,8 +133,8 @@ Public Class Form33
     ''' </summary>
     Function bunsu3(xx As Integer, yy As Integer, ue As String, sita As String, moji As String, ika As String) As Integer
 
-        Dim se As Integer, hase As Integer, moe As Integer, ike As Integer, owari As Integer
-        Dim ka As Integer
+        Dim uelen As Integer, hase As Integer, moe As Integer, ike As Integer, owari As Integer
+        Dim sitalen As Integer
         Dim ny As Integer, no As Integer, vam As Integer, vp As Integer
         Dim ue1 As String, ue2 As String, ue3 As String
         Dim kaz As Integer, kap As Integer, kal As Integer, kapy As Integer
@@ -142,8 +142,8 @@ Public Class Form33
         ue1 = ""
         ue2 = ""
         ue3 = ""
-        se = ue.Length
-        ka = sita.Length
+        uelen = ue.Length
+        sitalen = sita.Length
 
         If sita = "0" Then
             '分子のみ
@@ -151,9 +151,9 @@ Public Class Form33
             g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             ' With the 9 added at the end, a bare numerator advances 14 px per character. For
             ' "12", owari is 19, so the result is xx + 28 plus the trailing parts.
-            owari = se * 14 - 9
+            owari = uelen * 14 - 9
         Else
-            If se >= ka Then
+            If uelen >= sitalen Then
                 'x,yが途中にある？
                 ny = -1
                 ' A y is drawn 4 px higher than an x, matching the -10 against -6 used below.
@@ -206,23 +206,23 @@ Public Class Form33
 
                     ' This centres the shorter denominator at 7 px per missing character, so "125"
                     ' over "8" shifts the 8 by 14 px.
-                    hase = (se - ka) * 14 / 2
-                    owari = se * 14
+                    hase = (uelen - sitalen) * 14 / 2
+                    owari = uelen * 14
                     g3.DrawString(sita, fnt, Brushes.Black, xx + hase, yy + 28)
                     ' The bar runs 9 px past the 14 px-per-character estimate of the numerator.
                     g3.DrawLine(pen2b, xx, yy + 27, xx + owari + 9, yy + 27)
                 Else
                     'x,yがない
                     g3.DrawString(ue, fnt, Brushes.Black, xx + 1, yy + 0)
-                    hase = (se - ka) * 14 / 2
+                    hase = (uelen - sitalen) * 14 / 2
                     g3.DrawString(sita, fnt, Brushes.Black, xx + hase, yy + 28)
-                    owari = se * 14
+                    owari = uelen * 14
                     g3.DrawLine(pen2b, xx, yy + 27, xx + owari + 9, yy + 27)
                 End If  'xy
             Else
                 '上が下より小さいとき
                 g3.DrawString(sita, fnt, Brushes.Black, xx + 1, yy + 28)
-                moe = (ka - se) * 14 / 2
+                moe = (sitalen - uelen) * 14 / 2
                 If ue = "x" Then
                     g3.DrawString("x", fntcc, Brushes.Black, xx + moe, yy - 6)
                 ElseIf ue = "y" Then
@@ -230,7 +230,7 @@ Public Class Form33
                 Else
                     g3.DrawString(ue, fnt, Brushes.Black, xx + moe, yy + 0)
                 End If
-                owari = ka * 14
+                owari = sitalen * 14
                 g3.DrawLine(pen2b, xx, yy + 27, xx + owari + 9, yy + 27)
             End If
         End If

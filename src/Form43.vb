@@ -119,16 +119,16 @@ Public Class Form43
     ''' Returns the x where the next item can start. Widths assume 14 px per character in fnt.
     ''' </summary>
     Function bunsu3(xx As Integer, yy As Integer, ue As String, sita As String, moji As String, ika As String) As Integer
-        Dim ll, lll, xxx, xxxx, ix, waru As Integer
-        ll = ue.Length
-        lll = sita.Length
-        ' On this branch only the numerator is drawn, with no bar. The width ll*14-9 cancels the
+        Dim uelen, sitalen, xxx, xxxx, ix, waru As Integer
+        uelen = ue.Length
+        sitalen = sita.Length
+        ' On this branch only the numerator is drawn, with no bar. The width uelen*14-9 cancels the
         ' +9 added to the result below.
         If sita = "0" Then
             g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
-            xxxx = ll * 14 - 9
+            xxxx = uelen * 14 - 9
         Else
-            If ll >= lll Then
+            If uelen >= sitalen Then
                 Dim px As Integer
                 Dim ue1, ue2 As String
                 Dim huugou As String = ""
@@ -180,22 +180,22 @@ Public Class Form43
                     End If
                     ' Centres the shorter denominator: a 4-character numerator over a 2-character
                     ' denominator shifts it 14 px.
-                    waru = 14 * (ll - lll) / 2
-                    xxxx = ll * 14
+                    waru = 14 * (uelen - sitalen) / 2
+                    xxxx = uelen * 14
                     g3.DrawString(sita, fnt, Brushes.Black, xx + waru, yy + 28)
                     ' The bar runs 9 px past the estimated text width, and the return value
                     ' includes the same 9.
                     g3.DrawLine(pen2b, xx, yy + 27, xx + xxxx + 9, yy + 27)
                 Else
                     g3.DrawString(ue, fnt, Brushes.Black, xx + 1, yy + 0)
-                    waru = 14 * (ll - lll) / 2
+                    waru = 14 * (uelen - sitalen) / 2
                     g3.DrawString(sita, fnt, Brushes.Black, xx + waru, yy + 28)
-                    xxxx = ll * 14
+                    xxxx = uelen * 14
                     g3.DrawLine(pen2b, xx, yy + 27, xx + xxxx + 9, yy + 27)
                 End If
             Else
                 g3.DrawString(sita, fnt, Brushes.Black, xx + 1, yy + 28)
-                waru = 14 * (lll - ll) / 2
+                waru = 14 * (sitalen - uelen) / 2
                 If ue = "x" Then
                     g3.DrawString("x", fntcc, Brushes.Black, xx + waru, yy - 6)
                 Else
@@ -205,7 +205,7 @@ Public Class Form43
                         g3.DrawString(ue, fnt, Brushes.Black, xx + waru, yy + 0)
                     End If
                 End If
-                xxxx = lll * 14
+                xxxx = sitalen * 14
                 g3.DrawLine(pen2b, xx, yy + 27, xx + xxxx + 9, yy + 27)
             End If
         End If

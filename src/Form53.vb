@@ -125,18 +125,18 @@ Public Class Form53
     ''' </summary>
     Public Function bunsu3(ByVal xx As Integer, ByVal yy As Integer, ByVal ue As String, ByVal sita As String, ByVal moji As String, ByVal ika As String) As Integer
         Dim kk, mm, stw As Integer
-        Dim a1 As Integer = ue.Length
-        Dim a2 As Integer = sita.Length
+        Dim uelen As Integer = ue.Length
+        Dim sitalen As Integer = sita.Length
 
         ' A denominator of "0" marks a whole number, so ue is drawn alone, 13 px lower, with no
         ' bar.
         If sita = "0" Then
             g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
             ' Taking off 9 here cancels the 9 px bar overhang added to the return value, so a
-            ' whole number advances by a1 * 14.
-            stw = a1 * 14 - 9
+            ' whole number advances by uelen * 14.
+            stw = uelen * 14 - 9
         Else
-            If a1 >= a2 Then
+            If uelen >= sitalen Then
                 Dim lx, lxx, nx, lyx, ly, lyy, llxx, llyy As Integer
                 Dim st, stc, st2 As String
                 st = ""
@@ -189,8 +189,8 @@ Public Class Form53
                     End If
                     ' This centres the denominator under the numerator at 14 px per character. For
                     ' "120" over "7": 14 * 2 / 2 = 14 px.
-                    mm = 14 * (a1 - a2) / 2
-                    stw = a1 * 14
+                    mm = 14 * (uelen - sitalen) / 2
+                    stw = uelen * 14
 
                     g3.DrawString(sita, fnt, Brushes.Black, xx + mm, yy + 28)
                     ' The numerator sits at yy, the bar at yy + 27 and the denominator at yy + 28.
@@ -199,17 +199,17 @@ Public Class Form53
                 Else
                     g3.DrawString(ue, fnt, Brushes.Black, xx + 1, yy + 0)
 
-                    mm = 14 * (a1 - a2) / 2
+                    mm = 14 * (uelen - sitalen) / 2
                     g3.DrawString(sita, fnt, Brushes.Black, xx + mm, yy + 28)
 
-                    stw = a1 * 14
+                    stw = uelen * 14
                     g3.DrawLine(pen2b, xx, yy + 27, xx + stw + 9, yy + 27)
 
                 End If
             Else
                 g3.DrawString(sita, fnt, Brushes.Black, xx + 1, yy + 28)
 
-                mm = 14 * (a2 - a1) / 2
+                mm = 14 * (sitalen - uelen) / 2
                 If ue = "x" Then
                     g3.DrawString("x", fntcc, Brushes.Black, xx + mm, yy - 6)
                 Else
@@ -222,7 +222,7 @@ Public Class Form53
                     End If
                 End If
 
-                stw = a2 * 14
+                stw = sitalen * 14
                 g3.DrawLine(pen2b, xx, yy + 27, xx + stw + 9, yy + 27)
             End If
 

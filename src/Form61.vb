@@ -69,26 +69,26 @@ Public Class Form61
     ''' </summary>
     Public Function bunsu3(ByVal xx As Integer, ByVal yy As Integer, ByVal ue As String, ByVal sita As String,
                            ByVal moji As String, ByVal ika As String) As Integer
-        Dim a As Integer = ue.Length
-        Dim b As Integer = sita.Length
+        Dim uelen As Integer = ue.Length
+        Dim sitalen As Integer = sita.Length
         Dim d As Integer
         Dim e As Integer
         Dim f As Integer
         Dim h As Integer
 
-        ' "0" means no denominator. f = a*14 - 9 so later positions at xx + f + 9 start exactly 14
+        ' "0" means no denominator. f = uelen*14 - 9 so later positions at xx + f + 9 start exactly 14
         ' px per character after xx.
         If sita = "0" Then
             g3.DrawString(ue, fnt, Brushes.Black, xx, yy + 13)
-            f = a * 14 - 9
+            f = uelen * 14 - 9
             GoTo afterFraction
         End If
 
-        If a < b Then
+        If uelen < sitalen Then
             g3.DrawString(sita, fnt, Brushes.Black, xx + 1, yy + 28)
             ' A longer denominator sets the bar width (14 px per character). The numerator is
             ' centred over it: "x" over "60" is shifted by 7 px.
-            e = (14 * (b - a)) / 2
+            e = (14 * (sitalen - uelen)) / 2
             If ue = "x" Then
                 g3.DrawString("x", fntcc, Brushes.Black, xx + e, yy - 6)
             ElseIf ue = "y" Then
@@ -96,7 +96,7 @@ Public Class Form61
             Else
                 g3.DrawString(ue, fnt, Brushes.Black, xx + e, yy - 0)
             End If
-            f = b * 14
+            f = sitalen * 14
             g3.DrawLine(pen2b, xx, yy + 27, xx + f + 9, yy + 27)
             GoTo afterFraction
         End If
@@ -158,15 +158,15 @@ Public Class Form61
             End If
 
 
-            e = 14 * (a - b) / 2
-            f = a * 14
+            e = 14 * (uelen - sitalen) / 2
+            f = uelen * 14
             g3.DrawString(sita, fnt, Brushes.Black, xx + e, yy + 28)
             g3.DrawLine(pen2b, xx, yy + 27, xx + f + 9, yy + 27)
         Else
             g3.DrawString(ue, fnt, Brushes.Black, xx + 1, yy + 0)
-            e = (14 * (a - b)) / 2
+            e = (14 * (uelen - sitalen)) / 2
             g3.DrawString(sita, fnt, Brushes.Black, xx + e, yy + 28)
-            f = a * 14
+            f = uelen * 14
             g3.DrawLine(pen2b, xx, yy + 27, xx + f + 9, yy + 27)
 
         End If
