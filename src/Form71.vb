@@ -14,7 +14,7 @@ Public Class Form71
     Dim bunpen As New Pen(Color.Black, 4)
     Dim mypen1 As New Pen(Color.Black, 1)
     Dim mypen2 As New Pen(Color.Black, 3)
-    Dim fntz As New Font("ＭＳ　Ｐ明朝", 10)
+    Dim fntz As New Font("ＭＳ Ｐ明朝", 10)
     Dim s As String
     Dim zahyou As Bitmap = New Bitmap(580, 580)
     Dim g3 As Graphics = Graphics.FromImage(zahyou)

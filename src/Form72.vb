@@ -30,7 +30,7 @@ Public Class Form72
     Private mypen1 As New Pen(Color.Black, 1)
     Private mypen2 As New Pen(Color.Black, 3)
     '----------------------------------------------------------------
-    Private fntz As New Font("ＭＳ　Ｐ明朝", 10)
+    Private fntz As New Font("ＭＳ Ｐ明朝", 10)
     Private s As String
     ''' <summary>
     ''' Same size as PictureBox3. The origin is at pixel (290, 290), with 20 px per unit.
