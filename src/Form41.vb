@@ -689,71 +689,71 @@ Public Class Form41
         monnum = 1
 
         Dim bunsyou As String
-        Dim iti, ni, sannyu, sannyu2, syohin1, syohin2, hruhru, hru2 As Integer
+        Dim ticket, busFare, people1, people2, total1, total2, buses1, buses2 As Integer
 
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
 
         ' Ticket price is 4500–6500 in steps of 500, because Next's upper bound is exclusive. Bus
         ' fare is 72000–79000 in steps of 1000.
-        iti = 4000 + rnd.Next(1, 6) * 500
-        ni = rnd.Next(72, 80) * 1000
+        ticket = 4000 + rnd.Next(1, 6) * 500
+        busFare = rnd.Next(72, 80) * 1000
         Dim stx3, sty3 As String
         stx3 = ""
         sty3 = ""
         Select Case rnd.Next(0, 3)
             Case 0
-                sannyu = rnd.Next(40, 51)
-                hruhru = 1
+                people1 = rnd.Next(40, 51)
+                buses1 = 1
                 ' Example: x=5000 and y=75000 with 45 people and 1 bus give 300000.
-                syohin1 = iti * sannyu + ni * hruhru
-                stx3 = sannyu.ToString + "x+y=" + syohin1.ToString
-                hru2 = 2
+                total1 = ticket * people1 + busFare * buses1
+                stx3 = people1.ToString + "x+y=" + total1.ToString
+                buses2 = 2
                 Do
-                    sannyu2 = rnd.Next(80, 96)
-                Loop Until sannyu * hru2 <> hruhru * sannyu2
-                syohin2 = iti * sannyu2 + ni * hru2
-                sty3 = sannyu2.ToString + "x+2y=" + syohin2.ToString
+                    people2 = rnd.Next(80, 96)
+                Loop Until people1 * buses2 <> buses1 * people2
+                total2 = ticket * people2 + busFare * buses2
+                sty3 = people2.ToString + "x+2y=" + total2.ToString
 
             Case 1
-                sannyu = rnd.Next(40, 51)
-                hruhru = 1
-                syohin1 = iti * sannyu + ni * hruhru
-                stx3 = sannyu.ToString + "x+y=" + syohin1.ToString
+                people1 = rnd.Next(40, 51)
+                buses1 = 1
+                total1 = ticket * people1 + busFare * buses1
+                stx3 = people1.ToString + "x+y=" + total1.ToString
 
-                hru2 = 3
+                buses2 = 3
                 Do
-                    sannyu2 = rnd.Next(140, 160)
-                Loop Until sannyu * hru2 <> hruhru * sannyu2
-                syohin2 = iti * sannyu2 + ni * hru2
-                sty3 = sannyu2.ToString + "x+3y=" + syohin2.ToString
+                    people2 = rnd.Next(140, 160)
+                Loop Until people1 * buses2 <> buses1 * people2
+                total2 = ticket * people2 + busFare * buses2
+                sty3 = people2.ToString + "x+3y=" + total2.ToString
 
             Case 2
-                sannyu = rnd.Next(80, 96)
-                hruhru = 2
-                syohin1 = iti * sannyu + ni * hruhru
-                stx3 = sannyu.ToString + "x+2y=" + syohin1.ToString
+                people1 = rnd.Next(80, 96)
+                buses1 = 2
+                total1 = ticket * people1 + busFare * buses1
+                stx3 = people1.ToString + "x+2y=" + total1.ToString
 
-                hru2 = 3
+                buses2 = 3
                 Do
-                    sannyu2 = rnd.Next(140, 160)
-                Loop Until sannyu * hru2 <> hruhru * sannyu2
-                syohin2 = iti * sannyu2 + ni * hru2
-                sty3 = sannyu2.ToString + "x+3y=" + syohin2.ToString
+                    people2 = rnd.Next(140, 160)
+                Loop Until people1 * buses2 <> buses1 * people2
+                total2 = ticket * people2 + busFare * buses2
+                sty3 = people2.ToString + "x+3y=" + total2.ToString
 
         End Select
 
-        monkota(1) = iti
-        monkota(2) = ni
+        monkota(1) = ticket
+        monkota(2) = busFare
         monkotas(1) = stx3
         monkotas(2) = sty3
         ' Bus counts are turned into full-width digits; people and money stay half-width.
         ' nakabun2's byte-based wrap handles both.
-        bunsyou = "　ある地区でコンサートツアーを企画しました。１回目は参加者" + sannyu.ToString + "人であったので，バスを" +
-            StrConv(hruhru.ToString, VbStrConv.Wide, 0) + "台借りたところ，コンサートチケット代とバス代の合計は全部" +
-            "で" + syohin1.ToString + "円でした。２回目の参加者は" + sannyu2.ToString + "人だったので，バスを" +
-            StrConv(hru2.ToString, VbStrConv.Wide, 0) + "台借りたところ，チケット代とバス代の合計が" +
-            syohin2.ToString + "円でした。１人分のチケット代をx円，１台のバス代をy円として方程式をつくり，" +
+        bunsyou = "　ある地区でコンサートツアーを企画しました。１回目は参加者" + people1.ToString + "人であったので，バスを" +
+            StrConv(buses1.ToString, VbStrConv.Wide, 0) + "台借りたところ，コンサートチケット代とバス代の合計は全部" +
+            "で" + total1.ToString + "円でした。２回目の参加者は" + people2.ToString + "人だったので，バスを" +
+            StrConv(buses2.ToString, VbStrConv.Wide, 0) + "台借りたところ，チケット代とバス代の合計が" +
+            total2.ToString + "円でした。１人分のチケット代をx円，１台のバス代をy円として方程式をつくり，" +
             "１人分のチケット代と１台のバス代を求めなさい。"
 
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
@@ -770,188 +770,188 @@ Public Class Form41
         monnum = 2
 
         Dim bunsyou As String = ""
-        Dim hwait, katei, katei1, katei2, kateisa, sex1, sex2, zen As Integer
+        Dim remainder, boysCycling, girls, girlsCycling, difference, boysPercent, girlsPercent, boys As Integer
 
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
 
-        ' zen is the number of boys. Each case pairs the boys' percentage with a step of zen that
-        ' makes that percentage whole: 10% of multiples of 10, 12% of 25, 14% of 50, 16% of 25,
-        ' 18% of 50, 20% of 5, 15% of 20. katei is an Integer, so the Double product is rounded
-        ' back to that whole number.
+        ' Each case pairs the boys' percentage with a step of boys that makes that percentage
+        ' whole: 10% of multiples of 10, 12% of 25, 14% of 50, 16% of 25, 18% of 50, 20% of 5, 15% of
+        ' 20. boysCycling is an Integer, so the Double product is rounded back to that whole number.
         Select Case rnd.Next(0, 7)
             Case 0
-                sex1 = 10
-                zen = rnd.Next(10, 25) * 10
-                katei = zen * 0.1
+                boysPercent = 10
+                boys = rnd.Next(10, 25) * 10
+                boysCycling = boys * 0.1
                 Do
-                    sex2 = rnd.Next(5, 11) * 2
-                Loop Until sex1 <> sex2
+                    girlsPercent = rnd.Next(5, 11) * 2
+                Loop Until boysPercent <> girlsPercent
 
-                ' Searches girl counts upward from zen-21 for one whose sex2% is whole
-                ' (katei1*sex2 divisible by 100). Past zen+31 a new sex2 is drawn and the search
-                ' restarts. Example: zen=150, sex2=12 stops at 150, giving 18 girl cyclists.
-                katei1 = zen - 22
+                ' Searches girl counts upward from boys-21 for one whose girlsPercent% is whole
+                ' (girls*girlsPercent divisible by 100). Past boys+31 a new girlsPercent is drawn
+                ' and the search restarts. Example: boys=150, girlsPercent=12 stops at 150, giving
+                ' 18 girl cyclists.
+                girls = boys - 22
                 Do
-                    katei1 = katei1 + 1
-                    hwait = (katei1 * sex2) Mod 100
-                    If katei1 > (zen + 31) Then
+                    girls = girls + 1
+                    remainder = (girls * girlsPercent) Mod 100
+                    If girls > (boys + 31) Then
                         Do
-                            sex2 = rnd.Next(5, 11) * 2
-                        Loop Until sex1 <> sex2
-                        katei1 = zen - 22
+                            girlsPercent = rnd.Next(5, 11) * 2
+                        Loop Until boysPercent <> girlsPercent
+                        girls = boys - 22
                     End If
-                Loop Until hwait = 0
-                katei2 = katei1 * sex2 / 100
+                Loop Until remainder = 0
+                girlsCycling = girls * girlsPercent / 100
 
             Case 1
-                sex1 = 12
-                zen = rnd.Next(4, 11) * 25
-                katei = zen * 0.12
+                boysPercent = 12
+                boys = rnd.Next(4, 11) * 25
+                boysCycling = boys * 0.12
                 Do
-                    sex2 = rnd.Next(5, 11) * 2
-                Loop Until sex1 <> sex2
+                    girlsPercent = rnd.Next(5, 11) * 2
+                Loop Until boysPercent <> girlsPercent
 
-                katei1 = zen - 22
+                girls = boys - 22
                 Do
-                    katei1 = katei1 + 1
-                    hwait = (katei1 * sex2) Mod 100
-                    If katei1 > (zen + 31) Then
+                    girls = girls + 1
+                    remainder = (girls * girlsPercent) Mod 100
+                    If girls > (boys + 31) Then
                         Do
-                            sex2 = rnd.Next(5, 11) * 2
-                        Loop Until sex1 <> sex2
-                        katei1 = zen - 22
+                            girlsPercent = rnd.Next(5, 11) * 2
+                        Loop Until boysPercent <> girlsPercent
+                        girls = boys - 22
                     End If
-                Loop Until hwait = 0
-                katei2 = katei1 * sex2 / 100
+                Loop Until remainder = 0
+                girlsCycling = girls * girlsPercent / 100
 
             Case 2
-                sex1 = 14
-                zen = rnd.Next(2, 6) * 50
-                katei = zen * 0.14
+                boysPercent = 14
+                boys = rnd.Next(2, 6) * 50
+                boysCycling = boys * 0.14
                 Do
-                    sex2 = rnd.Next(5, 11) * 2
-                Loop Until sex1 <> sex2
+                    girlsPercent = rnd.Next(5, 11) * 2
+                Loop Until boysPercent <> girlsPercent
 
-                katei1 = zen - 22
+                girls = boys - 22
                 Do
-                    katei1 = katei1 + 1
-                    hwait = (katei1 * sex2) Mod 100
-                    If katei1 > (zen + 31) Then
+                    girls = girls + 1
+                    remainder = (girls * girlsPercent) Mod 100
+                    If girls > (boys + 31) Then
                         Do
-                            sex2 = rnd.Next(5, 11) * 2
-                        Loop Until sex1 <> sex2
-                        katei1 = zen - 22
+                            girlsPercent = rnd.Next(5, 11) * 2
+                        Loop Until boysPercent <> girlsPercent
+                        girls = boys - 22
                     End If
-                Loop Until hwait = 0
-                katei2 = katei1 * sex2 / 100
+                Loop Until remainder = 0
+                girlsCycling = girls * girlsPercent / 100
 
             Case 3
-                sex1 = 16
-                zen = rnd.Next(4, 11) * 25
-                katei = zen * 0.16
+                boysPercent = 16
+                boys = rnd.Next(4, 11) * 25
+                boysCycling = boys * 0.16
                 Do
-                    sex2 = rnd.Next(5, 11) * 2
-                Loop Until sex1 <> sex2
+                    girlsPercent = rnd.Next(5, 11) * 2
+                Loop Until boysPercent <> girlsPercent
 
-                katei1 = zen - 22
+                girls = boys - 22
                 Do
-                    katei1 = katei1 + 1
-                    hwait = (katei1 * sex2) Mod 100
-                    If katei1 > (zen + 31) Then
+                    girls = girls + 1
+                    remainder = (girls * girlsPercent) Mod 100
+                    If girls > (boys + 31) Then
                         Do
-                            sex2 = rnd.Next(5, 11) * 2
-                        Loop Until sex1 <> sex2
-                        katei1 = zen - 22
+                            girlsPercent = rnd.Next(5, 11) * 2
+                        Loop Until boysPercent <> girlsPercent
+                        girls = boys - 22
                     End If
-                Loop Until hwait = 0
-                katei2 = katei1 * sex2 / 100
+                Loop Until remainder = 0
+                girlsCycling = girls * girlsPercent / 100
 
             Case 4
-                sex1 = 18
-                zen = rnd.Next(2, 6) * 50
-                katei = zen * 0.18
+                boysPercent = 18
+                boys = rnd.Next(2, 6) * 50
+                boysCycling = boys * 0.18
                 Do
-                    sex2 = rnd.Next(5, 11) * 2
-                Loop Until sex1 <> sex2
+                    girlsPercent = rnd.Next(5, 11) * 2
+                Loop Until boysPercent <> girlsPercent
 
-                katei1 = zen - 22
+                girls = boys - 22
                 Do
-                    katei1 = katei1 + 1
-                    hwait = (katei1 * sex2) Mod 100
-                    If katei1 > (zen + 31) Then
+                    girls = girls + 1
+                    remainder = (girls * girlsPercent) Mod 100
+                    If girls > (boys + 31) Then
                         Do
-                            sex2 = rnd.Next(5, 11) * 2
-                        Loop Until sex1 <> sex2
-                        katei1 = zen - 22
+                            girlsPercent = rnd.Next(5, 11) * 2
+                        Loop Until boysPercent <> girlsPercent
+                        girls = boys - 22
                     End If
-                Loop Until hwait = 0
-                katei2 = katei1 * sex2 / 100
+                Loop Until remainder = 0
+                girlsCycling = girls * girlsPercent / 100
 
             Case 5
-                sex1 = 20
-                zen = rnd.Next(20, 51) * 5
-                katei = zen * 0.2
+                boysPercent = 20
+                boys = rnd.Next(20, 51) * 5
+                boysCycling = boys * 0.2
                 Do
-                    sex2 = rnd.Next(5, 11) * 2
-                Loop Until sex1 <> sex2
+                    girlsPercent = rnd.Next(5, 11) * 2
+                Loop Until boysPercent <> girlsPercent
 
-                katei1 = zen - 22
+                girls = boys - 22
                 Do
-                    katei1 = katei1 + 1
-                    hwait = (katei1 * sex2) Mod 100
-                    If katei1 > (zen + 31) Then
+                    girls = girls + 1
+                    remainder = (girls * girlsPercent) Mod 100
+                    If girls > (boys + 31) Then
                         Do
-                            sex2 = rnd.Next(5, 11) * 2
-                        Loop Until sex1 <> sex2
-                        katei1 = zen - 22
+                            girlsPercent = rnd.Next(5, 11) * 2
+                        Loop Until boysPercent <> girlsPercent
+                        girls = boys - 22
                     End If
-                Loop Until hwait = 0
-                katei2 = katei1 * sex2 / 100
+                Loop Until remainder = 0
+                girlsCycling = girls * girlsPercent / 100
 
             Case 6
-                sex1 = 15
-                zen = rnd.Next(5, 13) * 20
-                katei = zen * 0.15
+                boysPercent = 15
+                boys = rnd.Next(5, 13) * 20
+                boysCycling = boys * 0.15
                 Do
-                    sex2 = rnd.Next(5, 11) * 2
-                Loop Until sex1 <> sex2
+                    girlsPercent = rnd.Next(5, 11) * 2
+                Loop Until boysPercent <> girlsPercent
 
-                katei1 = zen - 22
+                girls = boys - 22
                 Do
-                    katei1 = katei1 + 1
-                    hwait = (katei1 * sex2) Mod 100
-                    If katei1 > (zen + 31) Then
+                    girls = girls + 1
+                    remainder = (girls * girlsPercent) Mod 100
+                    If girls > (boys + 31) Then
                         Do
-                            sex2 = rnd.Next(5, 11) * 2
-                        Loop Until sex1 <> sex2
-                        katei1 = zen - 22
+                            girlsPercent = rnd.Next(5, 11) * 2
+                        Loop Until boysPercent <> girlsPercent
+                        girls = boys - 22
                     End If
-                Loop Until hwait = 0
-                katei2 = katei1 * sex2 / 100
+                Loop Until remainder = 0
+                girlsCycling = girls * girlsPercent / 100
 
         End Select
         ' This is negative when more girls cycle. The sentence then says 少なかった, and the sign stays
         ' in the equation: 15 - 18 gives "0.1x-0.12y=-3".
-        kateisa = katei - katei2
-        If kateisa = 0 Then
+        difference = boysCycling - girlsCycling
+        If difference = 0 Then
             ' With no difference the sentence reads "差は同じだった。" with no comma.
             bunsyou = "同じだった。"
         Else
-            If kateisa > 0 Then
-                bunsyou = "，男子が女子より" + kateisa.ToString + "人多かった。"
+            If difference > 0 Then
+                bunsyou = "，男子が女子より" + difference.ToString + "人多かった。"
             Else
-                bunsyou = "，男子が女子より" + (-1 * kateisa).ToString + "人少なかった。"
+                bunsyou = "，男子が女子より" + (-1 * difference).ToString + "人少なかった。"
             End If
         End If
 
-        monkota(3) = zen
-        monkota(4) = katei1
-        monkotas(3) = "x+y=" + (zen + katei1).ToString
-        ' sex1 / 100 is Double division, so 10 prints as 0.1.
-        monkotas(4) = (sex1 / 100).ToString + "x-" + (sex2 / 100).ToString + "y=" + kateisa.ToString
+        monkota(3) = boys
+        monkota(4) = girls
+        monkotas(3) = "x+y=" + (boys + girls).ToString
+        ' boysPercent / 100 is Double division, so 10 prints as 0.1.
+        monkotas(4) = (boysPercent / 100).ToString + "x-" + (girlsPercent / 100).ToString + "y=" + difference.ToString
 
-        bunsyou = "　ある中学校の生徒数は" + (zen + katei1).ToString + "人である。このうち男子生徒の" + sex1.ToString + "％と女子の" + sex2.ToString + "％が自転車通学をしており，自転車通学の男子生徒と自転車通学の女子生徒の人数の差は" + bunsyou + "この中学校の男子をx人，女子をy人として連立方程式をつくり，男女の人数を求めなさい。"
+        bunsyou = "　ある中学校の生徒数は" + (boys + girls).ToString + "人である。このうち男子生徒の" + boysPercent.ToString + "％と女子の" + girlsPercent.ToString + "％が自転車通学をしており，自転車通学の男子生徒と自転車通学の女子生徒の人数の差は" + bunsyou + "この中学校の男子をx人，女子をy人として連立方程式をつくり，男女の人数を求めなさい。"
 
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g.DrawString("２.", fnt, Brushes.Black, 0, 0)
@@ -967,32 +967,32 @@ Public Class Form41
         monnum = 3
 
         Dim bunsyou As String
-        Dim syohin1, syohin2, sannyu, ni, syohin, hwait As Integer
+        Dim priceA, priceB, countA1, countB1, countA2, countB2 As Integer
 
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
-        syohin1 = rnd.Next(21, 31) * 10
-        syohin2 = rnd.Next(31, 45) * 10
-        sannyu = rnd.Next(2, 7)
+        priceA = rnd.Next(21, 31) * 10
+        priceB = rnd.Next(31, 45) * 10
+        countA1 = rnd.Next(2, 7)
         Do
-            ni = rnd.Next(2, 7)
-        Loop Until sannyu <> ni
-        syohin = rnd.Next(2, 8)
+            countB1 = rnd.Next(2, 7)
+        Loop Until countA1 <> countB1
+        countA2 = rnd.Next(2, 8)
         Do
-            hwait = rnd.Next(2, 8)
-        Loop Until syohin <> hwait And ni <> hwait And sannyu * hwait <> ni * syohin
+            countB2 = rnd.Next(2, 8)
+        Loop Until countA2 <> countB2 And countB1 <> countB2 And countA1 * countB2 <> countB1 * countA2
 
-        monkota(5) = syohin1
-        monkota(6) = syohin2
-        Dim nedan1, nedan2 As Integer
-        nedan1 = syohin1 * sannyu + syohin2 * ni
-        nedan2 = syohin1 * syohin + syohin2 * hwait
-        monkotas(5) = sannyu.ToString + "x+" + ni.ToString + "y=" + nedan1.ToString
-        monkotas(6) = syohin.ToString + "x+" + hwait.ToString + "y=" + nedan2.ToString
+        monkota(5) = priceA
+        monkota(6) = priceB
+        Dim total1, total2 As Integer
+        total1 = priceA * countA1 + priceB * countB1
+        total2 = priceA * countA2 + priceB * countB2
+        monkotas(5) = countA1.ToString + "x+" + countB1.ToString + "y=" + total1.ToString
+        monkotas(6) = countA2.ToString + "x+" + countB2.ToString + "y=" + total2.ToString
 
-        bunsyou = "　２種類のくだものの缶詰Ａ，Ｂがあります。Ａを" + StrConv(sannyu.ToString, VbStrConv.Wide,
-            0) + "個，Ｂを" + StrConv(ni.ToString, VbStrConv.Wide, 0) + "個買うときの代金の合計は" + nedan1.ToString + "円，Ａを" +
-            StrConv(syohin.ToString, VbStrConv.Wide, 0) + "個，Ｂを" + StrConv(hwait.ToString, VbStrConv.Wide, 0) + "個買うときの代金の合計は" + nedan2.ToString + "円でした。缶詰Ａ１個をx円，Ｂ１個をy円として連立方程式をつくり，それぞれの代金を求めなさい。"
+        bunsyou = "　２種類のくだものの缶詰Ａ，Ｂがあります。Ａを" + StrConv(countA1.ToString, VbStrConv.Wide,
+            0) + "個，Ｂを" + StrConv(countB1.ToString, VbStrConv.Wide, 0) + "個買うときの代金の合計は" + total1.ToString + "円，Ａを" +
+            StrConv(countA2.ToString, VbStrConv.Wide, 0) + "個，Ｂを" + StrConv(countB2.ToString, VbStrConv.Wide, 0) + "個買うときの代金の合計は" + total2.ToString + "円でした。缶詰Ａ１個をx円，Ｂ１個をy円として連立方程式をつくり，それぞれの代金を求めなさい。"
 
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g.DrawString("３.", fnt, Brushes.Black, 0, 0)
@@ -1008,48 +1008,48 @@ Public Class Form41
         monnum = 4
 
         Dim bunsyou As String
-        Dim ten, syou, yy, yy2, hru As Integer
+        Dim minutes1, minutes2, remainder, speedA, speedB As Integer
 
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
-        ' A's speed y meets ten*y - ten*hru = x (A laps B going the same way) and syou*hru +
-        ' syou*y = x (they meet going opposite ways). So y = hru*(ten+syou)/(ten-syou), repeated
-        ' until the division is exact and 150 < y < 400. Example: syou=3, ten=7, hru=100 give
+        ' A's speed y meets minutes1*y - minutes1*speedB = x (A laps B going the same way) and
+        ' minutes2*speedB + minutes2*y = x (they meet going opposite ways). So
+        ' y = speedB*(minutes1+minutes2)/(minutes1-minutes2), repeated until the division is exact
+        ' and 150 < y < 400. Example: minutes2=3, minutes1=7, speedB=100 give
         ' y=250.
         Do
-            syou = rnd.Next(3, 5)
-            ten = syou + rnd.Next(1, 5)
+            minutes2 = rnd.Next(3, 5)
+            minutes1 = minutes2 + rnd.Next(1, 5)
             Select Case rnd.Next(0, 3)
                 Case 0
-                    hru = 100
+                    speedB = 100
                 Case 1
-                    hru = 120
+                    speedB = 120
                 Case 2
-                    hru = 150
+                    speedB = 150
             End Select
 
-            yy = ((ten + syou) * hru) Mod (ten - syou)
+            remainder = ((minutes1 + minutes2) * speedB) Mod (minutes1 - minutes2)
             ' "/" is floating division. The result is kept only when the Mod above is 0, so the
             ' conversion to Integer is exact.
-            yy2 = (hru * (ten + syou)) / (ten - syou)
-        Loop Until yy = 0 And yy2 > 150 And yy2 < 400
+            speedA = (speedB * (minutes1 + minutes2)) / (minutes1 - minutes2)
+        Loop Until remainder = 0 And speedA > 150 And speedA < 400
 
-        Dim kyori, hayarf As Integer
-        hayarf = yy2
+        Dim kyori As Integer
         ' With the example above the course is 3*(100+250) = 1050 m, which also equals 7*250 -
         ' 7*100.
-        kyori = hru * syou + yy2 * syou
+        kyori = speedB * minutes2 + speedA * minutes2
 
         monkota(7) = kyori
-        monkota(8) = hayarf
-        monkotas(7) = ten.ToString + "y-x=" + (hru * ten).ToString
-        monkotas(8) = "x=" + (hru * syou).ToString + "+" + syou.ToString + "y"
+        monkota(8) = speedA
+        monkotas(7) = minutes1.ToString + "y-x=" + (speedB * minutes1).ToString
+        monkotas(8) = "x=" + (speedB * minutes2).ToString + "+" + minutes2.ToString + "y"
 
         bunsyou = "　ある公園の右回りも左回りも可能なランニングと散歩ができる周回コース" +
-            "で，午前中同じ地点からＡ君は右回りに進み，Ｂ君も右回りに分速" + hru.ToString +
+            "で，午前中同じ地点からＡ君は右回りに進み，Ｂ君も右回りに分速" + speedB.ToString +
             "mで進んだ。Ａ君が1周した後" +
-            "走り始めてから" + ten.ToString + "分後Ｂ君に追いついた。午後はＡ君は同じ速さで左回り進み，Ｂ君はそのまま右回り" +
-            "に分速" + hru.ToString + "mで進み，同じ地点から進み始めてから" + syou.ToString + "分後に二人は出会った。このとき，" +
+            "走り始めてから" + minutes1.ToString + "分後Ｂ君に追いついた。午後はＡ君は同じ速さで左回り進み，Ｂ君はそのまま右回り" +
+            "に分速" + speedB.ToString + "mで進み，同じ地点から進み始めてから" + minutes2.ToString + "分後に二人は出会った。このとき，" +
             "周回コースの1周の距離をxm，Ａ君の速さを分速ymとして方程式をつくり，コースの１周の距離とＡ君の速さをそれぞ" +
             "れ求めなさい。"
 
@@ -1073,7 +1073,7 @@ Public Class Form41
         PictureBox3.Image = img3
 
         Dim jikan As Integer
-        Dim jikan1, hayaruh, hashiruh As Integer
+        Dim jikan1, jikan2, michinori As Integer
         hayaru = rnd.Next(6, 10) * 10
         hashiru = rnd.Next(11, 20) * 10
 
@@ -1098,24 +1098,24 @@ Public Class Form41
         ' Walking minutes run from 3 to jikan-2, so at least 2 minutes of running remain. With
         ' jikan 13 the range is 3–11.
         jikan1 = rnd.Next(3, jikan - 1)
-        hayaruh = jikan - jikan1
+        jikan2 = jikan - jikan1
         ' Example: 60 m/min for 5 minutes and 120 m/min for 8 give 1260 m.
-        hashiruh = hayaru * jikan1 + hashiru * hayaruh
+        michinori = hayaru * jikan1 + hashiru * jikan2
         ' Over 1000 m the distance is written in km as a decimal, e.g. "1.26km". Exactly 1000
         ' stays "1000m".
-        If hashiruh > 1000 Then
-            kyori = (hashiruh / 1000).ToString + "km"
+        If michinori > 1000 Then
+            kyori = (michinori / 1000).ToString + "km"
         Else
-            kyori = hashiruh.ToString + "m"
+            kyori = michinori.ToString + "m"
         End If
         monkota(9) = jikan1
-        monkota(10) = hayaruh
+        monkota(10) = jikan2
         monkotas(9) = "x+y=" + jikan.ToString
-        monkotas(10) = hayaru.ToString + "x+" + hashiru.ToString + "y=" + hashiruh.ToString
+        monkotas(10) = hayaru.ToString + "x+" + hashiru.ToString + "y=" + michinori.ToString
 
         monkota(11) = jikan1 * hayaru
-        monkota(12) = hayaruh * hashiru
-        monkotas(11) = "x+y=" + hashiruh.ToString
+        monkota(12) = jikan2 * hashiru
+        monkotas(11) = "x+y=" + michinori.ToString
         ' monkotas 12–14 are the denominators and right side of x/hayaru + y/hashiru = jikan,
         ' which Button7 draws as fractions.
         monkotas(12) = hayaru.ToString
@@ -1145,122 +1145,122 @@ Public Class Form41
     Sub mon6()
         monnum = 6
 
-        Dim bunsyou, hzyosei1, zyo10 As String
-        Dim hdan, zyodan, ahdan, azdan As Integer
+        Dim bunsyou, danBunsu0, zyoBunsu0 As String
+        Dim hdan, zyodan, ahdan, danBunbo As Integer
 
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
 
-        hzyosei1 = ""
-        zyo10 = ""
-        Dim hritu, zyoritu As String
-        hritu = ""
-        zyoritu = ""
-        ' Each boys' row pairs last year's fraction 1/azdan with this year's 2/azdan in lowest
-        ' terms (８分の１ becomes ４分の１). hdan is picked so 1.1*hdan/azdan*2 is whole: 150 gives
+        danBunsu0 = ""
+        zyoBunsu0 = ""
+        Dim danBunsu1, zyoBunsu1 As String
+        danBunsu1 = ""
+        zyoBunsu1 = ""
+        ' Each boys' row pairs last year's fraction 1/danBunbo with this year's 2/danBunbo in lowest
+        ' terms (８分の１ becomes ４分の１). hdan is picked so 1.1*hdan/danBunbo*2 is whole: 150 gives
         ' 165/5*2 = 66.
         Select Case rnd.Next(0, 6)
             Case 0
                 hdan = 150
-                azdan = 5
-                hzyosei1 = "５分の１"
-                hritu = "５分の２"
+                danBunbo = 5
+                danBunsu0 = "５分の１"
+                danBunsu1 = "５分の２"
             Case 1
                 hdan = 160
-                azdan = 8
-                hzyosei1 = "８分の１"
-                hritu = "４分の１"
+                danBunbo = 8
+                danBunsu0 = "８分の１"
+                danBunsu1 = "４分の１"
             Case 2
                 hdan = 180
-                azdan = 6
-                hzyosei1 = "６分の１"
-                hritu = "３分の１"
+                danBunbo = 6
+                danBunsu0 = "６分の１"
+                danBunsu1 = "３分の１"
             Case 3
                 hdan = 200
-                azdan = 5
-                hzyosei1 = "５分の１"
-                hritu = "５分の２"
+                danBunbo = 5
+                danBunsu0 = "５分の１"
+                danBunsu1 = "５分の２"
             Case 4
                 hdan = 210
-                azdan = 7
-                hzyosei1 = "７分の１"
-                hritu = "７分の２"
+                danBunbo = 7
+                danBunsu0 = "７分の１"
+                danBunsu1 = "７分の２"
             Case 5
                 hdan = 240
-                azdan = 8
-                hzyosei1 = "８分の１"
-                hritu = "４分の１"
+                danBunbo = 8
+                danBunsu0 = "８分の１"
+                danBunsu1 = "４分の１"
 
         End Select
         ' 1.1*hdan is a Double, and assigning it to an Integer rounds away the floating error,
         ' e.g. 1.1*150 becomes 165.
         ahdan = 1.1 * hdan
 
-        Dim azzyodan, zyosei1 As Integer
+        Dim azzyodan, zyoBunbo As Integer
         ' Girls' rows follow the same rule with 5% growth: 140 gives 147/7*2 = 42. The row is
         ' redrawn until its denominator differs from the boys'.
         Do
             Select Case rnd.Next(0, 5)
                 Case 0
                     zyodan = 140
-                    zyosei1 = 7
-                    zyo10 = "７分の１"
-                    zyoritu = "７分の２"
+                    zyoBunbo = 7
+                    zyoBunsu0 = "７分の１"
+                    zyoBunsu1 = "７分の２"
                 Case 1
                     zyodan = 160
-                    zyosei1 = 8
-                    zyo10 = "８分の１"
-                    zyoritu = "４分の１"
+                    zyoBunbo = 8
+                    zyoBunsu0 = "８分の１"
+                    zyoBunsu1 = "４分の１"
                 Case 2
                     zyodan = 180
-                    zyosei1 = 3
-                    zyo10 = "３分の１"
-                    zyoritu = "３分の２"
+                    zyoBunbo = 3
+                    zyoBunsu0 = "３分の１"
+                    zyoBunsu1 = "３分の２"
                 Case 3
                     zyodan = 200
-                    zyosei1 = 5
-                    zyo10 = "５分の１"
-                    zyoritu = "５分の２"
+                    zyoBunbo = 5
+                    zyoBunsu0 = "５分の１"
+                    zyoBunsu1 = "５分の２"
                 Case 4
                     zyodan = 240
-                    zyosei1 = 6
-                    zyo10 = "６分の１"
-                    zyoritu = "３分の１"
+                    zyoBunbo = 6
+                    zyoBunsu0 = "６分の１"
+                    zyoBunsu1 = "３分の１"
 
             End Select
-        Loop Until azdan <> zyosei1
+        Loop Until danBunbo <> zyoBunbo
         azzyodan = 1.05 * zyodan
 
         Dim nen0, nen1 As Integer
         ' With these tables both totals are whole: 150/5 + 140/7 = 50 last year and 66 + 42 = 108
         ' this year.
-        nen0 = hdan / azdan + zyodan / zyosei1
-        nen1 = ahdan / azdan * 2 + azzyodan / zyosei1 * 2
+        nen0 = hdan / danBunbo + zyodan / zyoBunbo
+        nen1 = ahdan / danBunbo * 2 + azzyodan / zyoBunbo * 2
 
         monkota(13) = hdan
         monkota(14) = zyodan
-        monkotas(15) = azdan.ToString
-        monkotas(16) = zyosei1.ToString
+        monkotas(15) = danBunbo.ToString
+        monkotas(16) = zyoBunbo.ToString
         monkotas(17) = nen0.ToString
-        ' Reduces 2/azdan for the answer. Even 8 gives numerator "1" over "4"; odd 5 gives "2"
+        ' Reduces 2/danBunbo for the answer. Even 8 gives numerator "1" over "4"; odd 5 gives "2"
         ' over "5". Slots 19/18 and 21/20 hold numerator/denominator.
-        If azdan Mod 2 = 0 Then
-            monkotas(18) = (azdan / 2).ToString
+        If danBunbo Mod 2 = 0 Then
+            monkotas(18) = (danBunbo / 2).ToString
             monkotas(19) = "1"
         Else
-            monkotas(18) = azdan.ToString
+            monkotas(18) = danBunbo.ToString
             monkotas(19) = "2"
         End If
-        If zyosei1 Mod 2 = 0 Then
-            monkotas(20) = (zyosei1 / 2).ToString
+        If zyoBunbo Mod 2 = 0 Then
+            monkotas(20) = (zyoBunbo / 2).ToString
             monkotas(21) = "1"
         Else
-            monkotas(20) = zyosei1.ToString
+            monkotas(20) = zyoBunbo.ToString
             monkotas(21) = "2"
         End If
         monkotas(22) = nen1.ToString
 
-        bunsyou = "　ある中学校の全校生徒に新聞を読んでいるかアンケートをとったところ，昨年は男子の" + hzyosei1 + "，女子の" + zyo10 + "が読んでおり，新聞を読んでいる人数の合計は" + nen0.ToString + "人だった。今年は男子の人数が昨年より10％増え新聞を読んでいる割合も" + hritu + "となった。女子は昨年より人数が5％増え新聞を読んでいる割合も" + zyoritu + "となり，新聞を読んでいる人数の合計は" + nen1.ToString + "人となった。昨年度の男子をx人，女子をy人として連立方程式をつくり，それぞれの人数を求めなさい。"
+        bunsyou = "　ある中学校の全校生徒に新聞を読んでいるかアンケートをとったところ，昨年は男子の" + danBunsu0 + "，女子の" + zyoBunsu0 + "が読んでおり，新聞を読んでいる人数の合計は" + nen0.ToString + "人だった。今年は男子の人数が昨年より10％増え新聞を読んでいる割合も" + danBunsu1 + "となった。女子は昨年より人数が5％増え新聞を読んでいる割合も" + zyoBunsu1 + "となり，新聞を読んでいる人数の合計は" + nen1.ToString + "人となった。昨年度の男子をx人，女子をy人として連立方程式をつくり，それぞれの人数を求めなさい。"
 
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g.DrawString("６.", fnt, Brushes.Black, 0, 0)
