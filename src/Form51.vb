@@ -835,89 +835,88 @@ End Sub
         Dim ss1 As String
         Dim s1 As String
         Dim s2 As String
-        Dim male As Integer
-        Dim female As Integer
+        Dim malePercent As Integer
+        Dim maleLastYear As Integer
         ' Each percentage is paired with a step that makes the change a whole number of people.
         ' For 5%, the step is 20: 20k × 105/100 = 21k. For 4% or 8%, the step is 25, and for 2% or
-        ' 6%, it is 50. Here female is the count later shown as 男子社員 (x), and female2 the one
-        ' shown as 女子社員 (y).
+        ' 6%, it is 50.
         Dim ri As Integer = rnd.Next(0, 10)
         Select Case ri
             Case 0
-                male = 1
-                female = 100 * rnd.Next(8, 11)
+                malePercent = 1
+                maleLastYear = 100 * rnd.Next(8, 11)
             Case 1
-                male = 2
-                female = 50 * rnd.Next(16, 21)
+                malePercent = 2
+                maleLastYear = 50 * rnd.Next(16, 21)
             Case 2
-                male = 3
-                female = 100 * rnd.Next(8, 11)
+                malePercent = 3
+                maleLastYear = 100 * rnd.Next(8, 11)
             Case 3
-                male = 4
-                female = 25 * rnd.Next(32, 41)
+                malePercent = 4
+                maleLastYear = 25 * rnd.Next(32, 41)
             Case 4
-                male = 5
-                female = 20 * rnd.Next(40, 55)
+                malePercent = 5
+                maleLastYear = 20 * rnd.Next(40, 55)
             Case 5
-                male = 6
-                female = 50 * rnd.Next(16, 21)
+                malePercent = 6
+                maleLastYear = 50 * rnd.Next(16, 21)
             Case 6
-                male = 7
-                female = 100 * rnd.Next(8, 11)
+                malePercent = 7
+                maleLastYear = 100 * rnd.Next(8, 11)
             Case 7
-                male = 8
-                female = 25 * rnd.Next(32, 41)
+                malePercent = 8
+                maleLastYear = 25 * rnd.Next(32, 41)
             Case 8
-                male = 9
-                female = 100 * rnd.Next(8, 11)
+                malePercent = 9
+                maleLastYear = 100 * rnd.Next(8, 11)
             Case 9
-                male = 10
-                female = 10 * rnd.Next(80, 101)
+                malePercent = 10
+                maleLastYear = 10 * rnd.Next(80, 101)
         End Select
         ' Exact because of the pairing above. With 5% and 900: 945.
-        Dim male2 As Integer = female * (100 + male) / 100
-        Dim male3 As Integer
-        Dim female2 As Integer
-        Dim female3 As Integer
+        Dim maleThisYear As Integer = maleLastYear * (100 + malePercent) / 100
+        Dim femalePercent As Integer
+        Dim femaleLastYear As Integer
+        Dim femaleThisYear As Integer
         Do
         ri = rnd.Next(0, 10)
             Select Case ri
                 Case 0
-                    male3 = 1
-                    female2 = 100 * rnd.Next(8, 11)
+                    femalePercent = 1
+                    femaleLastYear = 100 * rnd.Next(8, 11)
                 Case 1
-                    male3 = 2
-                    female2 = 50 * rnd.Next(16, 21)
+                    femalePercent = 2
+                    femaleLastYear = 50 * rnd.Next(16, 21)
                 Case 2
-                    male3 = 3
-                    female2 = 100 * rnd.Next(8, 11)
+                    femalePercent = 3
+                    femaleLastYear = 100 * rnd.Next(8, 11)
                 Case 3
-                    male3 = 4
-                    female2 = 25 * rnd.Next(32, 41)
+                    femalePercent = 4
+                    femaleLastYear = 25 * rnd.Next(32, 41)
                 Case 4
-                    male3 = 5
-                    female2 = 20 * rnd.Next(40, 55)
+                    femalePercent = 5
+                    femaleLastYear = 20 * rnd.Next(40, 55)
                 Case 5
-                    male3 = 6
-                    female2 = 50 * rnd.Next(16, 21)
+                    femalePercent = 6
+                    femaleLastYear = 50 * rnd.Next(16, 21)
                 Case 6
-                    male3 = 7
-                    female2 = 100 * rnd.Next(8, 11)
+                    femalePercent = 7
+                    femaleLastYear = 100 * rnd.Next(8, 11)
                 Case 7
-                    male3 = 8
-                    female2 = 25 * rnd.Next(32, 41)
+                    femalePercent = 8
+                    femaleLastYear = 25 * rnd.Next(32, 41)
                 Case 8
-                    male3 = 9
-                    female2 = 100 * rnd.Next(8, 11)
+                    femalePercent = 9
+                    femaleLastYear = 100 * rnd.Next(8, 11)
                 Case 9
-                    male3 = 10
-                    female2 = 10 * rnd.Next(80, 101)
+                    femalePercent = 10
+                    femaleLastYear = 10 * rnd.Next(80, 101)
             End Select
             ' The same pairing keeps this exact for a decrease. With 8% and 900: 828.
-            female3 = (100 - male3) * female2 / 100
-        Loop Until male <> male3
-        Dim gokei As Integer = female + female2
-        Dim gokei2 As Integer = male2 + female3
+            femaleThisYear = (100 - femalePercent) * femaleLastYear / 100
+        Loop Until malePercent <> femalePercent
+        Dim gokei As Integer = maleLastYear + femaleLastYear
+        Dim gokei2 As Integer = maleThisYear + femaleThisYear
         Dim ss2 As String
         ' The sentence wording depends on the sign, so the text never shows a negative count. A
         ' zero change gets its own wording.
@@ -930,21 +929,21 @@ End Sub
                 ss2 = (gokei - gokei2).ToString & "人減少しました。"
             End If
         End If
-        monkota(1) = female
-        monkota(2) = female2
+        monkota(1) = maleLastYear
+        monkota(2) = femaleLastYear
         monkotas(1) = "x+y=" & gokei.ToString
         ' The change equation uses the two rates as decimals. With 900 and 900, +5% and -8%, it
         ' reads 0.05x-0.08y=-27, which matches 45 - 72.
-        monkotas(2) = (male / 100).ToString & "x-" & (male3 / 100).ToString & "y=" & (gokei2 - gokei).ToString
-        monkotas(7) = ((100 + male) / 100).ToString & "x+" & ((100 - male3) / 100).ToString & "y=" & gokei2.ToString
-        monkota(3) = male2
-        monkota(4) = female3
+        monkotas(2) = (malePercent / 100).ToString & "x-" & (femalePercent / 100).ToString & "y=" & (gokei2 - gokei).ToString
+        monkotas(7) = ((100 + malePercent) / 100).ToString & "x+" & ((100 - femalePercent) / 100).ToString & "y=" & gokei2.ToString
+        monkota(3) = maleThisYear
+        monkota(4) = femaleThisYear
         monkotas(3) = "x+y=" & gokei2.ToString
-        monkotas(4) = ((100 + male) / 100).ToString
-        monkotas(5) = ((100 - male3) / 100).ToString
+        monkotas(4) = ((100 + malePercent) / 100).ToString
+        monkotas(5) = ((100 - femalePercent) / 100).ToString
         monkotas(6) = gokei.ToString
-        ss1 = "　ある会社の昨年の社員数は" & gokei.ToString & "人だった。今年は昨年より男子社員が" & male.ToString & _
-               "％増加し，女子社員が" & male3.ToString & "％減少し，全部で" & ss2
+        ss1 = "　ある会社の昨年の社員数は" & gokei.ToString & "人だった。今年は昨年より男子社員が" & malePercent.ToString & _
+               "％増加し，女子社員が" & femalePercent.ToString & "％減少し，全部で" & ss2
         s1 = "　昨年度の男子社員の人数をx人，女子社員の人数をy人として連立方程式をつくり，それぞれの人数を求めなさい。"
         s2 = "　今年度の男子社員の人数をx人，女子社員の人数をy人として連立方程式をつくり，それぞれの人数を求めなさい。"
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
@@ -967,24 +966,24 @@ End Sub
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
         Dim ss1 As String
-        Dim omote As Integer = rnd.Next(2, 11)
-        Dim omote2 As Integer
+        Dim omoteTen As Integer = rnd.Next(2, 11)
+        Dim uraTen As Integer
         Do
-            omote2 = rnd.Next(2, 11)
-        Loop Until omote <> omote2
-        Dim ura As Integer = rnd.Next(5, 21)
-        Dim ura2 As Integer
+            uraTen = rnd.Next(2, 11)
+        Loop Until omoteTen <> uraTen
+        Dim omoteKai As Integer = rnd.Next(5, 21)
+        Dim uraKai As Integer
         Do
-            ura2 = rnd.Next(5, 21)
-        Loop Until ura <> ura2
-        Dim total As Integer = ura + ura2
-        Dim total2 As Integer = omote * ura + omote2 * ura2
-        monkota(5) = ura
-        monkota(6) = ura2
+            uraKai = rnd.Next(5, 21)
+        Loop Until omoteKai <> uraKai
+        Dim total As Integer = omoteKai + uraKai
+        Dim total2 As Integer = omoteTen * omoteKai + uraTen * uraKai
+        monkota(5) = omoteKai
+        monkota(6) = uraKai
         monkotas(8) = "x+y=" & total.ToString
-        monkotas(9) = omote.ToString & "x+" & omote2.ToString & "y=" & total2.ToString
+        monkotas(9) = omoteTen.ToString & "x+" & uraTen.ToString & "y=" & total2.ToString
 
-        ss1 = "　スタートは0点からで，コインを投げ表が出たら" & omote.ToString & "点加え，裏が出たら" & omote2.ToString & _
+        ss1 = "　スタートは0点からで，コインを投げ表が出たら" & omoteTen.ToString & "点加え，裏が出たら" & uraTen.ToString & _
             "点加えるゲームがある。" & total.ToString & "回投げ" & total2.ToString & "点のとき，表と裏はそれぞれ何回" & _
               "出たか，表をx回，裏をy回として連立方程式をつくり，それぞれの回数を求めなさい。"
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
