@@ -1095,64 +1095,64 @@ End Sub
         Dim ss1 As String
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
-        Dim up As Integer
-        Dim down As Integer
+        Dim upSpeed As Integer
+        Dim upLength As Integer
         Dim bunshi As Integer
         Dim up2 As Integer
-        Dim bunshi2 As Integer
-        Dim gokei As Integer
-        Dim down2 As Integer
+        Dim amari As Integer
+        Dim downSpeed As Integer
+        Dim downLength As Integer
         Dim bunshi3 As Integer
         Dim bunshi4 As Integer
-        Dim wa As Integer
-        Dim sa As Integer
-        Dim hireai2 As Integer
+        Dim hi1 As Integer
+        Dim amari2 As Integer
+        Dim hi2 As Integer
         Do
             Do
                 ' Up speeds are multiples of 3 from 36 to 60 that are not multiples of 5: 36, 39,
                 ' 42, 48, 51, 54, 57.
-                up = rnd.Next(12, 21) * 3
-            Loop Until up Mod 5 <> 0
-            down = 40
+                upSpeed = rnd.Next(12, 21) * 3
+            Loop Until upSpeed Mod 5 <> 0
+            upLength = 40
             bunshi = 0
             Do
                 bunshi = bunshi + 1
-                ' up2 is the metres the up train covers in bunshi tenths of a minute (up km/h is
-                ' up*100/60 m per tenth), plus its 40 m length. The loop keeps it a whole multiple
-                ' of 100 m, over 80, with more than 15 tenths. For up = 39, bunshi = 24 gives 1560
-                ' + 40 = 1600. After 150 tries a new speed is drawn.
-                up2 = bunshi * up / 60 * 100 + down
-                bunshi2 = up2 Mod 100
+                ' up2 is the metres the up train covers in bunshi tenths of a minute (upSpeed km/h
+                ' is upSpeed*100/60 m per tenth), plus its upLength of 40 m. The loop keeps it a
+                ' whole multiple of 100 m, over 80, with more than 15 tenths. For upSpeed = 39,
+                ' bunshi = 24 gives 1560 + 40 = 1600. After 150 tries a new speed is drawn.
+                up2 = bunshi * upSpeed / 60 * 100 + upLength
+                amari = up2 Mod 100
                 If bunshi > 150 Then
                     bunshi = 0
                     Do
-                        up = rnd.Next(12, 21) * 3
-                    Loop Until up Mod 5 <> 0
+                        upSpeed = rnd.Next(12, 21) * 3
+                    Loop Until upSpeed Mod 5 <> 0
                 End If
-            Loop Until bunshi2 = 0 And up2 > 80 And bunshi > 15
-            down2 = 20
+            Loop Until amari = 0 And up2 > 80 And bunshi > 15
+            downLength = 20
             Do
                 ' Down speed is a multiple of 3 from 45 to 120, not a multiple of 5. It must be
-                ' more than up - 10.
-                gokei = rnd.Next(15, 41) * 3
-            Loop Until up < gokei + 10 And gokei Mod 5 <> 0
+                ' more than upSpeed - 10.
+                downSpeed = rnd.Next(15, 41) * 3
+            Loop Until upSpeed < downSpeed + 10 And downSpeed Mod 5 <> 0
             bunshi3 = 0
             Do
                 bunshi3 = bunshi3 + 1
                 If bunshi - bunshi3 < 0 Then
                     bunshi3 = 0
                     Do
-                        gokei = rnd.Next(12, 21) * 3
-                    Loop Until up < gokei + 10 And gokei Mod 5 <> 0
+                        downSpeed = rnd.Next(12, 21) * 3
+                    Loop Until upSpeed < downSpeed + 10 And downSpeed Mod 5 <> 0
                 Else
-                    ' bunshi4 is where the down train's tail is: its head runs gokei*(bunshi -
+                    ' bunshi4 is where the down train's tail is: its head runs downSpeed*(bunshi -
                     ' bunshi3) tenths' worth of metres, minus its 20 m length. It must also be a
-                    ' multiple of 100. For gokei = 54, bunshi3 = 6 gives 90*18 - 20 = 1600. If
-                    ' bunshi3 passes bunshi, a new gokei is drawn and the count restarts.
-                    bunshi4 = gokei * (bunshi - bunshi3) / 60 * 100 - down2
+                    ' multiple of 100. For downSpeed = 54, bunshi3 = 6 gives 90*18 - 20 = 1600. If
+                    ' bunshi3 passes bunshi, a new downSpeed is drawn and the count restarts.
+                    bunshi4 = downSpeed * (bunshi - bunshi3) / 60 * 100 - downLength
                 End If
-                sa = bunshi4 Mod 100
-            Loop Until sa = 0
+                amari2 = bunshi4 Mod 100
+            Loop Until amari2 = 0
 
             Dim n As Integer = 1
 
@@ -1164,22 +1164,22 @@ End Sub
                     n = ii
                 End If
             Next ii
-            wa = up2 / 100 / n
-            hireai2 = bunshi4 / 100 / n
-        Loop Until wa + hireai2 <> (up2 + bunshi4) / 100
+            hi1 = up2 / 100 / n
+            hi2 = bunshi4 / 100 / n
+        Loop Until hi1 + hi2 <> (up2 + bunshi4) / 100
 
         monkota(9) = up2 + bunshi4
         monkota(10) = bunshi
-        monkotas(12) = wa.ToString
-        monkotas(13) = hireai2.ToString
-        monkotas(14) = (wa + hireai2).ToString
-        monkotas(15) = "-0.04=" & up.ToString
-        monkotas(16) = "+0.02=" & gokei.ToString & "("
+        monkotas(12) = hi1.ToString
+        monkotas(13) = hi2.ToString
+        monkotas(14) = (hi1 + hi2).ToString
+        monkotas(15) = "-0.04=" & upSpeed.ToString
+        monkotas(16) = "+0.02=" & downSpeed.ToString & "("
         monkotas(17) = bunshi3.ToString
 
-        ss1 = "　上り電車の長さが40mで時速" & up.ToString & "km，下り電車の長さが20mで時速" & gokei.ToString & "kmで走行している。上り電車が完全にトンネルに入り終わって" &
-            "から" & (bunshi3 / 10).ToString & "分後に，下り電車の先頭がトンネルに入り始めた。その後，上り電車側からトンネル" & wa.ToString & "" &
-            ":" & hireai2.ToString & "地点で上り電車の先頭部分と下りの電車の最後尾がすれ違った。トンネルの長さをxkm，上り電車がトン" & _
+        ss1 = "　上り電車の長さが40mで時速" & upSpeed.ToString & "km，下り電車の長さが20mで時速" & downSpeed.ToString & "kmで走行している。上り電車が完全にトンネルに入り終わって" &
+            "から" & (bunshi3 / 10).ToString & "分後に，下り電車の先頭がトンネルに入り始めた。その後，上り電車側からトンネル" & hi1.ToString & "" &
+            ":" & hi2.ToString & "地点で上り電車の先頭部分と下りの電車の最後尾がすれ違った。トンネルの長さをxkm，上り電車がトン" & _
             "ネルに入り終わってから，上り電車の先頭が下り電車の最後尾とすれ違うまでの時間をy分として連立方程式をつくり，それぞ" &
             "れの値を求めなさい。"
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
