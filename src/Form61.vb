@@ -932,17 +932,17 @@ afterFraction:
         Do
             En1 = rnd.Next(10, 21) * 10
         Loop While You1 = En1
-        Dim You2 As Integer = rnd.Next(1, 10)
-        Dim En2 As Integer = You2 + rnd.Next(2, 10)
-        ' Suu is always at least 2. The answer is x = En2 pieces of You1 yen and y = You2 pieces
-        ' of En1 yen. The names cross, and Button7 pairs monkota(3) with (5) and (4) with (6). For
+        Dim kosu2 As Integer = rnd.Next(1, 10)
+        Dim kosu1 As Integer = kosu2 + rnd.Next(2, 10)
+        ' Suu is always at least 2. The answer is x = kosu1 pieces of You1 yen and y = kosu2 pieces
+        ' of En1 yen, and Button7 pairs monkota(3) with (5) and (4) with (6). For
         ' example, 120 and 150 yen with 8 and 3 pieces gives a total of 1410.
-        Dim Suu As Integer = En2 - You2
-        Dim monko As Integer = En2 * You1 + You2 * En1 '代金の合計
+        Dim Suu As Integer = kosu1 - kosu2
+        Dim monko As Integer = kosu1 * You1 + kosu2 * En1 '代金の合計
         monkota(3) = You1
         monkota(4) = En1
-        monkota(5) = En2
-        monkota(6) = You2
+        monkota(5) = kosu1
+        monkota(6) = kosu2
         monkotas(3) = "x-y=" + Suu.ToString
         monkotas(4) = You1.ToString + "x+" + En1.ToString + "y=" + monko.ToString
 
@@ -1055,8 +1055,7 @@ afterFraction:
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
         PictureBox3.Image = img3
         Dim mon As String
-        ' Inside this method, mon1 names this string, not the method mon1.
-        Dim mon1 As String = ""
+        Dim zikanmoji As String = ""
         Dim saisyo As Integer = rnd.Next(4, 7)
         Dim saigo As Integer = rnd.Next(9, 16)
         Dim taka As Integer = rnd.Next(6, 11)
@@ -1087,9 +1086,9 @@ afterFraction:
         zikan = zikanhu1 + zikan2
         sifun = zikan \ 60
         sibyou = zikan - sifun * 60
-        If sifun = 0 Then mon1 = "" Else mon1 = sifun.ToString + "時間"
-        If sibyou = 0 Then mon1 = mon1 Else mon1 = mon1 + sibyou.ToString + "分"
-        If zikanbyou <> 0 Then mon1 = mon1 + zikanbyou.ToString + "秒"
+        If sifun = 0 Then zikanmoji = "" Else zikanmoji = sifun.ToString + "時間"
+        If sibyou = 0 Then zikanmoji = zikanmoji Else zikanmoji = zikanmoji + sibyou.ToString + "分"
+        If zikanbyou <> 0 Then zikanmoji = zikanmoji + zikanbyou.ToString + "秒"
         monkotas(7) = (zikanhu / 100).ToString + "分"
         monkotas(8) = zikan2.ToString + "分"
         ' Speeds and the distance are scaled by 1000 so the answer equation is in metres per
@@ -1101,7 +1100,7 @@ afterFraction:
         ' line.
         monkota(9) = zikanhu + zikan2 * 100
         mon = "　厚子さんは，家から" + taka.ToString + "km離れた森林公園へ行くのに，最初は時速" + saisyo.ToString _
-            + "kmで歩き，その後時速" + saigo.ToString + "kmで走り，" + mon1 + "で森林公園に着きました。" _
+            + "kmで歩き，その後時速" + saigo.ToString + "kmで走り，" + zikanmoji + "で森林公園に着きました。" _
             + "歩いた時間をx分，走った時間をy分として連立方程式をつくり，それぞれの時間を" _
             + "求めなさい。"
 
