@@ -19,7 +19,7 @@ Public Class Form13
     ''' <summary>
     ''' This is the raster operation passed to BitBlt for a plain source copy.
     ''' </summary>
-    Private Const SRCCOPY As Integer = 13369376
+    Private Const SRCCOPY As Integer = &HCC0020
     <DllImport("gdi32.dll")>
     Private Shared Function BitBlt( _
     ByVal hdcDest As IntPtr, _
