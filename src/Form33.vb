@@ -91,22 +91,21 @@ Public Class Form33
     Public Function CaptureControl(ByVal ctrl As Control) As Bitmap
         'コントロールの画像を取得
         Dim myGraphics As Graphics = ctrl.CreateGraphics()
-        ' This local memoryImage shadows the field, and only the caller stores the result there.
         ' Passing myGraphics gives the bitmap the screen's resolution.
-        Dim memoryImage As New Bitmap(ctrl.ClientRectangle.Width, ctrl.ClientRectangle.Height, myGraphics)
-        Dim memoryGraphics As Graphics = Graphics.FromImage(memoryImage)
+        Dim bmp As New Bitmap(ctrl.ClientRectangle.Width, ctrl.ClientRectangle.Height, myGraphics)
+        Dim memoryGraphics As Graphics = Graphics.FromImage(bmp)
         Dim dc1 As IntPtr = myGraphics.GetHdc()
         Dim dc2 As IntPtr = memoryGraphics.GetHdc()
         ' BitBlt copies the pixels now on screen, so anything overlapping the form at this moment
         ' is captured as well. SRCCOPY copies the source pixels unchanged.
-        BitBlt(dc2, 0, 0, memoryImage.Width, memoryImage.Height, dc1, 0, 0, SRCCOPY)
+        BitBlt(dc2, 0, 0, bmp.Width, bmp.Height, dc1, 0, 0, SRCCOPY)
         ' Each HDC must be released before its Graphics is used again or disposed.
         myGraphics.ReleaseHdc(dc1)
         memoryGraphics.ReleaseHdc(dc2)
         memoryGraphics.Dispose()
         myGraphics.Dispose()
 
-        Return memoryImage
+        Return bmp
     End Function
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
