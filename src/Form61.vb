@@ -1237,8 +1237,8 @@ afterFraction:
                 sikibun3(50, 120, monkotas(5))
                 sikibun3(50, 160, monkotas(6))
             Case 4
-                g3.DrawString("歩いた時間　" + monkotas(7).ToString, fnt, Brushes.Black, 0, 0)
-                g3.DrawString("走った時間　" + monkotas(8).ToString, fnt, Brushes.Black, 0, 40)
+                g3.DrawString("歩いた時間　" + monkotas(7), fnt, Brushes.Black, 0, 0)
+                g3.DrawString("走った時間　" + monkotas(8), fnt, Brushes.Black, 0, 40)
                 g3.DrawString("式", fnt, Brushes.Black, 0, 80)
                 kakko(40, 130)
                 Dim a As Integer
